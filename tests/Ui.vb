@@ -1,0 +1,61 @@
+<Assembly: Apartment(System.Threading.ApartmentState.STA)>
+
+''' <summary>
+''' The program's default form instances, a way to fill Form1's grid, and a way to run a click
+''' that shows message boxes: each box is read and closed while the click waits on it.
+''' </summary>
+Friend Module Ui
+
+    Friend ReadOnly Property Forms As DipAnalyst.My.MyProject.MyForms
+        Get
+            Return DipAnalyst.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Runs the action and returns the text of every message box it showed.</summary>
+    Friend Function Messages(ByVal action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim textField = GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic).GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim timer As New Timer With {.Interval = 20}
+        AddHandler timer.Tick, Sub()
+                                   For Each open In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If open.GetType().DeclaringType Is GetType(MessageBox) Then
+                                           seen.Add(CStr(textField.GetValue(open)))
+                                           open.Close()
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    ''' <summary>Shows the Data Entry Page with these rows (dip direction, dip, symbol code) and slope values.</summary>
+    Friend Function DataEntry(ByVal rows As Double(,), Optional ByVal azimuth As String = "180", Optional ByVal angle As String = "60", Optional ByVal friction As String = "30") As DipAnalyst.Form1
+        Dim page = Forms.Form1
+        page.Show()
+        page.CheckBox1.Checked = False
+        page.DataGridView1.Rows.Clear()
+        For r = 0 To rows.GetUpperBound(0)
+            page.DataGridView1.Rows.Add(rows(r, 0).ToString(), rows(r, 1).ToString(), rows(r, 2).ToString())
+        Next
+        page.TextBox1.Text = azimuth
+        page.TextBox2.Text = angle
+        page.TextBox3.Text = friction
+        Return page
+    End Function
+End Module
+
+''' <summary>Closes every window a test left open, so that each test starts on fresh default instances.</summary>
+Public MustInherit Class UiTest
+
+    <TearDown> Public Sub CloseWindows()
+        For Each open In Application.OpenForms.Cast(Of Form)().ToList()
+            open.Close()
+        Next
+    End Sub
+End Class
