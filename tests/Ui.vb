@@ -12,16 +12,23 @@ Friend Module Ui
         End Get
     End Property
 
-    ''' <summary>Runs the action and returns the text of every message box it showed.</summary>
-    Friend Function Messages(ByVal action As Action) As List(Of String)
+    ''' <summary>
+    ''' Runs the action and returns the text of every message box it showed. A file dialog that
+    ''' it opens gets saveAs typed into its file name box and its Save button clicked.
+    ''' </summary>
+    Friend Function Messages(ByVal action As Action, Optional ByVal saveAs As String = Nothing) As List(Of String)
+        Const Hidden = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim seen As New List(Of String)
-        Dim textField = GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic).GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim timer As New Timer With {.Interval = 20}
         AddHandler timer.Tick, Sub()
                                    For Each open In Application.OpenForms.Cast(Of Form)().ToList()
                                        If open.GetType().DeclaringType Is GetType(MessageBox) Then
-                                           seen.Add(CStr(textField.GetValue(open)))
+                                           seen.Add(CStr(open.GetType().GetField("msgbox_text", Hidden).GetValue(open)))
                                            open.Close()
+                                       ElseIf open.GetType().DeclaringType Is GetType(CommonDialog) Then
+                                           Dim dialog = open.GetType().GetField("owner", Hidden).GetValue(open)
+                                           CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = saveAs
+                                           CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
                                        End If
                                    Next
                                End Sub

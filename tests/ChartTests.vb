@@ -1,0 +1,112 @@
+Imports System.Windows.Forms.DataVisualization.Charting
+
+''' <summary>
+''' The three index plots on the planes of CalculatorTests (120/50, 240/50, 000/70, 170/40) run
+''' through the Discontinuity Intersection Calculator, and Plane's factor of safety distribution.
+''' </summary>
+Public Class ChartTests
+    Inherits UiTest
+
+    Private Shared Function Calculated() As DipAnalyst.Form1
+        Dim page = DataEntry(New Double(,) {{120, 50, 1}, {240, 50, 1}, {0, 70, 1}, {170, 40, 1}})
+        page.Button9.PerformClick()
+        Return page
+    End Function
+
+    ''' <summary>The points of a series as "x=y", y to four places.</summary>
+    Private Shared Function Plotted(ByVal chart As Chart, ByVal name As String) As String
+        Return String.Join(" ", chart.Series(name).Points.Select(Function(p) p.XValue & "=" & Math.Round(p.YValues(0), 4)))
+    End Function
+
+    <Test> Public Sub Form3PlotsTheIndicesAgainstSlopeAngle()
+        Calculated().Button3.PerformClick()
+        Dim window = Forms.Form3
+        window.TextBox2.Text = "180"
+        window.TextBox3.Text = "30"
+        window.TextBox1.Text = "30"
+        window.TextBox4.Text = "60"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button1.PerformClick()))
+        ' 170/40 slides once the face is steeper than about 40.4; 000/70 topples once 90 + 30 - angle <= 70.
+        Assert.AreEqual("30=0 40=0.3333 50=0.5 60=0.5", Plotted(window.Chart1, "Wedge Failure Index"))
+        Assert.AreEqual("30=0 40=0 50=0.25 60=0.25", Plotted(window.Chart1, "Plane Failure Index"))
+        Assert.AreEqual("30=0 40=0 50=0.25 60=0.25", Plotted(window.Chart1, "Toppling Failure Index"))
+    End Sub
+
+    <Test> Public Sub Form4PlotsTheIndicesAgainstSlopeAzimuth()
+        Calculated().Button4.PerformClick()
+        Dim window = Forms.Form4
+        window.TextBox1.Text = "60"
+        window.TextBox3.Text = "30"
+        window.TextBox2.Text = "120"
+        window.TextBox4.Text = "240"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button1.PerformClick()))
+        Assert.AreEqual("120=0.5 150=0.5 180=0.5 210=0.5 240=0.5", Plotted(window.Chart1, "Wedge Failure Index"))
+        ' 120/50 slides at 120, 170/40 at 150 and 180, 240/50 at 240; nothing within 20 degrees of 210.
+        Assert.AreEqual("120=0.25 150=0.25 180=0.25 210=0 240=0.25", Plotted(window.Chart1, "Plane Failure Index"))
+        Assert.AreEqual("120=0 150=0.25 180=0.25 210=0.25 240=0", Plotted(window.Chart1, "Toppling Failure Index"))
+    End Sub
+
+    <Test> Public Sub Form9PlotsTheIndicesAgainstFrictionAngle()
+        Calculated().Button5.PerformClick()
+        Dim window = Forms.Form9
+        window.TextBox1.Text = "180"
+        window.TextBox2.Text = "60"
+        window.TextBox3.Text = "20"
+        window.TextBox4.Text = "50"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button3.PerformClick()))
+        ' The three wedge lines plunge 30.8 to 39.9: none is as steep as a friction angle of 40.
+        Assert.AreEqual("20=0.5 30=0.5 40=0 50=0", Plotted(window.Chart1, "Wedge Failure Index"))
+        Assert.AreEqual("20=0.25 30=0.25 40=0.25 50=0", Plotted(window.Chart1, "Plane Failure Index"))
+        Assert.AreEqual("20=0.25 30=0.25 40=0.25 50=0", Plotted(window.Chart1, "Toppling Failure Index"))
+    End Sub
+
+    <Test> Public Sub PlanePlotsTheFactorOfSafetyDistributionOfTheGridRows()
+        ' Dry slope, no crack, face 180/60, height 50, cohesion 1000, friction 25, density 160:
+        ' FS = (c Z csc b + W cos b tan 25) / (W sin b) for the rows that can slide; 100/40 is
+        ' off the face's direction and 180/20 flatter than the friction angle.
+        Dim page = DataEntry(New Double(,) {{180, 30, 1}, {185, 45, 1}, {170, 35, 1}, {100, 40, 1}, {175, 50, 1}, {180, 20, 1}, {180, 55, 1}})
+        page.Button7.PerformClick()
+        Dim window = Forms.Plane
+        window.RadioButton7.Checked = True
+        For Each box In {window.TextBox3, window.TextBox16, window.TextBox17, window.TextBox18, window.TextBox22, window.TextBox23}
+            box.Text = "1"
+        Next
+        window.TextBox15.Text = "180"
+        window.TextBox2.Text = "60"
+        window.TextBox1.Text = "50"
+        window.TextBox21.Text = "180"
+        window.TextBox4.Text = "30"
+        window.TextBox5.Text = "1000"
+        window.TextBox6.Text = "25"
+        window.TextBox7.Text = "160"
+        window.TextBox8.Text = "62.4"
+        window.TextBox11.Text = "0"
+        window.TextBox12.Text = "0"
+        window.TextBox14.Text = "5"
+        window.TextBox25.Text = "1"
+        window.TextBox24.Text = "3"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button2.PerformClick()))
+        CollectionAssert.AreEqual({"1.67", "1.65", "1.56", "2.02", "3.36"}, File.ReadAllLines("c:\dipanalystdat\fs.txt"))
+        Assert.AreEqual("1.5=60 2.5=20 3.5=20", Plotted(window.Chart1, "Factor of Safety Distribution"))
+    End Sub
+
+    <Test> Public Sub ExportChartWritesTheDrawnChartAsABitmap()
+        Calculated().Button3.PerformClick()
+        Dim window = Forms.Form3
+        window.TextBox2.Text = "180"
+        window.TextBox3.Text = "30"
+        window.TextBox1.Text = "60"
+        window.TextBox4.Text = "60"
+        Messages(Sub() window.Button1.PerformClick())
+        Dim saved = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".bmp")
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button4.PerformClick(), saved))
+        Using image As New Bitmap(saved)
+            Assert.AreEqual(window.Chart1.Size, image.Size)
+            Assert.AreEqual(Imaging.ImageFormat.Bmp.Guid, image.RawFormat.Guid)
+            ' The wedge index at 60 is the first series' point, drawn in the Bright palette's green.
+            Dim greens = Enumerable.Range(0, image.Width).Count(Function(x) Enumerable.Range(0, image.Height).Any(Function(y) image.GetPixel(x, y).ToArgb() = Color.Green.ToArgb()))
+            Assert.That(greens, [Is].GreaterThan(5))
+        End Using
+        File.Delete(saved)
+    End Sub
+End Class
