@@ -43,10 +43,13 @@ Public Class Form2
 
         If TextBox1.Text = String.Empty Or TextBox2.Text = String.Empty Or TextBox3.Text = String.Empty Then
             MsgBox("Enter slope azimuth, slope angle, and friction angle!")
+            Exit Sub
         ElseIf Not IsNumeric(TextBox1.Text) Or Not IsNumeric(TextBox2.Text) Or Not IsNumeric(TextBox3.Text) Then
             MsgBox("Enter numeric values for slope azimuth, slope angle, and friction angle!")
+            Exit Sub
         ElseIf TextBox1.Text > 360 Or TextBox1.Text < 0 Or TextBox2.Text < 0 Or TextBox2.Text > 90 Or TextBox3.Text < 0 Or TextBox3.Text > 90 Then
             MsgBox("Invalid slope azimuth, slope angle, and friction angle!")
+            Exit Sub
         Else
             ' Every grid loop stops at RowCount - 2, so the last grid row is never read as data.
             For i = 0 To Form1.DataGridView1.RowCount - 2 Step 1

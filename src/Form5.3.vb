@@ -1241,8 +1241,11 @@ Partial Public Class Form5
                 slope_angle = Form1.TextBox2.Text
                 frict_angle = Form1.TextBox3.Text
 
-                ' This traces the slope face as dip vectors. With no 90° clamp in this mode, a
-                ' vertical face draws at the centre.
+                ' This traces the slope face as dip vectors, with a vertical face drawn at 89.5°
+                ' as in the other modes.
+                If slope_angle = 90 Then
+                    slope_angle = 89.5
+                End If
                 For a_rad = 0.1 To 90 Step 0.01
                     draw_normal = dip_dir + a_rad
                     angle_mid = Abs(dip_dir - draw_normal)

@@ -352,8 +352,8 @@ Public Class Form6
         g.DrawEllipse(Pens.Black, 20, 20, 448, 448)
         Form5.PictureBox1.Image = bm
 
-        ' The guard reads Form1's boxes, but everything drawn below reads this form's boxes.
-        If Form1.TextBox1.Text = String.Empty Or Form1.TextBox2.Text = String.Empty Or Form1.TextBox3.Text = String.Empty Then
+        ' The guard reads this form's boxes, which everything drawn below reads.
+        If TextBox1.Text = String.Empty Or TextBox2.Text = String.Empty Or TextBox3.Text = String.Empty Then
             va = va + 1
         End If
         If va >= 1 Then

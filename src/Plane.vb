@@ -138,7 +138,7 @@ Public Class Plane
                         'cracDept = ztc tension crack depth
                         'friction = phi angle between surfaces
 
-                        Dim C1 = (2 * cohesion) / (RockGamma * Z * U) 'cohesive force (2c)/(z*rockgamma*u)
+                        Dim C1 = (2 * cohesion) / (RockGamma * Z) * U 'cohesive force (2c)/(z*rockgamma)*u
                         Dim D1 = (((V * b) - (zw * U) - (zw * c))) * (Math.Tan(dAngleW)) 'water force in tension crack (V*b - zw*U-zw*piwg1)*tan(phi)
                         Dim E1 = V + (zw * c * b) 'driving force for water
                         Dim Ac As Double = (C1 + D1) / E1
@@ -457,7 +457,7 @@ Public Class Plane
                             'z slope hieght
                             'cracDept = ztc tension crack depth
                             'friction = phi angle between surfaces
-                            Dim C1 = (2 * cohesion) / (RockGamma * Z * U) 'cohesive force (2c)/(z*rockgamma*u)
+                            Dim C1 = (2 * cohesion) / (RockGamma * Z) * U 'cohesive force (2c)/(z*rockgamma)*u
                             Dim D1 = (((V * b) - (zw * U) - (zw * c))) * (Math.Tan(dAngleW)) 'water force in tension crack (V*b - zw*U-zw*piwg1)*tan(phi)
                             Dim E1 = V + (zw * c * b) 'driving force for water
                             Ac = (C1 + D1) / E1

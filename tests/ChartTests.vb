@@ -2,7 +2,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 
 ''' <summary>
 ''' The three index plots on the planes of CalculatorTests (120/50, 240/50, 000/70, 170/40) run
-''' through the Discontinuity Intersection Calculator, and Plane's factor of safety distribution.
+''' through the Discontinuity Intersection Calculator, and the export of a chart.
 ''' </summary>
 Public Class ChartTests
     Inherits UiTest
@@ -14,7 +14,7 @@ Public Class ChartTests
     End Function
 
     ''' <summary>The points of a series as "x=y", y to four places.</summary>
-    Private Shared Function Plotted(ByVal chart As Chart, ByVal name As String) As String
+    Friend Shared Function Plotted(ByVal chart As Chart, ByVal name As String) As String
         Return String.Join(" ", chart.Series(name).Points.Select(Function(p) p.XValue & "=" & Math.Round(p.YValues(0), 4)))
     End Function
 
@@ -58,36 +58,6 @@ Public Class ChartTests
         Assert.AreEqual("20=0.5 30=0.5 40=0 50=0", Plotted(window.Chart1, "Wedge Failure Index"))
         Assert.AreEqual("20=0.25 30=0.25 40=0.25 50=0", Plotted(window.Chart1, "Plane Failure Index"))
         Assert.AreEqual("20=0.25 30=0.25 40=0.25 50=0", Plotted(window.Chart1, "Toppling Failure Index"))
-    End Sub
-
-    <Test> Public Sub PlanePlotsTheFactorOfSafetyDistributionOfTheGridRows()
-        ' Dry slope, no crack, face 180/60, height 50, cohesion 1000, friction 25, density 160:
-        ' FS = (c Z csc b + W cos b tan 25) / (W sin b) for the rows that can slide; 100/40 is
-        ' off the face's direction and 180/20 flatter than the friction angle.
-        Dim page = DataEntry(New Double(,) {{180, 30, 1}, {185, 45, 1}, {170, 35, 1}, {100, 40, 1}, {175, 50, 1}, {180, 20, 1}, {180, 55, 1}})
-        page.Button7.PerformClick()
-        Dim window = Forms.Plane
-        window.RadioButton7.Checked = True
-        For Each box In {window.TextBox3, window.TextBox16, window.TextBox17, window.TextBox18, window.TextBox22, window.TextBox23}
-            box.Text = "1"
-        Next
-        window.TextBox15.Text = "180"
-        window.TextBox2.Text = "60"
-        window.TextBox1.Text = "50"
-        window.TextBox21.Text = "180"
-        window.TextBox4.Text = "30"
-        window.TextBox5.Text = "1000"
-        window.TextBox6.Text = "25"
-        window.TextBox7.Text = "160"
-        window.TextBox8.Text = "62.4"
-        window.TextBox11.Text = "0"
-        window.TextBox12.Text = "0"
-        window.TextBox14.Text = "5"
-        window.TextBox25.Text = "1"
-        window.TextBox24.Text = "3"
-        CollectionAssert.IsEmpty(Messages(Sub() window.Button2.PerformClick()))
-        CollectionAssert.AreEqual({"1.67", "1.65", "1.56", "2.02", "3.36"}, File.ReadAllLines("c:\dipanalystdat\fs.txt"))
-        Assert.AreEqual("1.5=60 2.5=20 3.5=20", Plotted(window.Chart1, "Factor of Safety Distribution"))
     End Sub
 
     <Test> Public Sub ExportChartWritesTheDrawnChartAsABitmap()

@@ -41,6 +41,24 @@ Friend Module Ui
         Return seen
     End Function
 
+    ''' <summary>Raises a mouse event (MouseDown, MouseMove, MouseClick, ...) on a control at x, y, as the pointer would.</summary>
+    Friend Sub Mouse(ByVal control As Control, ByVal kind As String, ByVal x As Integer, ByVal y As Integer)
+        GetType(Control).GetMethod("On" & kind, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(control, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
+    ''' <summary>The points of an image drawn in this colour.</summary>
+    Friend Function Pixels(ByVal image As Image, ByVal colour As Color) As List(Of Point)
+        Dim found As New List(Of Point)
+        Dim bitmap = CType(image, Bitmap)
+        For x = 0 To bitmap.Width - 1
+            For y = 0 To bitmap.Height - 1
+                If bitmap.GetPixel(x, y).ToArgb() = colour.ToArgb() Then found.Add(New Point(x, y))
+            Next
+        Next
+        Return found
+    End Function
+
     ''' <summary>Shows the Data Entry Page with these rows (dip direction, dip, symbol code) and slope values.</summary>
     Friend Function DataEntry(ByVal rows As Double(,), Optional ByVal azimuth As String = "180", Optional ByVal angle As String = "60", Optional ByVal friction As String = "30") As DipAnalyst.Form1
         Dim page = Forms.Form1
