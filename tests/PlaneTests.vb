@@ -42,4 +42,65 @@ Public Class PlaneTests
         Assert.AreEqual("1.5=60 2.5=20 3.5=20", ChartTests.Plotted(window.Chart1, "Factor of Safety Distribution"))
     End Sub
 
+    ''' <summary>
+    ''' Factors of safety worked out by hand with cohesion 200, water 50 % of the crack and 20 high
+    ''' in the discontinuity: U = 0.9 csc 30 = 1.8, V = (0.99 cot 30 - cot 60) sin 30 = 0.569 for a
+    ''' crack in the upper surface, W = 0.5 x 160 x 50^2 x (cot 30 - cot 60). Water along the
+    ''' discontinuity and crack is the case in SlipTests.
+    ''' </summary>
+    <Test> Public Sub CalculateGivesTheFactorOfSafetyOfEachWaterAndCrackCase()
+        Dim window = Slope("200", "50")
+        window.TextBox11.Text = "20"
+        window.CheckBox1.Checked = True
+        Dim cases = {window.RadioButton3, window.RadioButton5, window.RadioButton7, window.RadioButton8}
+        Dim expected = {"0.97", "0.96", "0.98", "0.93"}
+        For i = 0 To cases.Length - 1
+            cases(i).Checked = True
+            CollectionAssert.IsEmpty(Messages(Sub() window.Button1.PerformClick()))
+            Assert.AreEqual(expected(i), window.TextBox13.Text, cases(i).Text)
+        Next
+        ' A crack case needs exactly one crack position.
+        window.RadioButton3.Checked = True
+        window.CheckBox2.Checked = True
+        CollectionAssert.AreEqual({"Please Select One Tension Crack Position"}, Messages(Sub() window.Button1.PerformClick()))
+        ' 180/30 against a face dipping 60 toward 090 is 90 degrees off the face.
+        window.TextBox15.Text = "90"
+        CollectionAssert.AreEqual({"Plane Failure Not Kinematically Possible"}, Messages(Sub() window.Button1.PerformClick()))
+    End Sub
+
+    <Test> Public Sub StepButtonsChangeTheirValuesAndUnitButtonsTheCaptions()
+        Dim window = Slope("200")
+        window.TextBox16.Text = "50"
+        window.TextBox17.Text = "5"
+        window.TextBox3.Text = "10"
+        window.TextBox18.Text = "20"
+        window.TextBox22.Text = "30"
+        window.TextBox23.Text = "2"
+        Dim steps = {window.Button6, window.Button5, window.Button5, window.Button8, window.Button7, window.Button7,
+                     window.Button13, window.Button14, window.Button14, window.Button3, window.Button17, window.Button17,
+                     window.Button18, window.Button19, window.Button19, window.Button20, window.Button21, window.Button21}
+        For Each button In steps
+            button.PerformClick()
+        Next
+        ' Each value stepped down once and up twice by its own step box.
+        Assert.AreEqual({"250", "30", "70", "200", "210", "32"},
+                        {window.TextBox5.Text, window.TextBox6.Text, window.TextBox2.Text, window.TextBox15.Text, window.TextBox21.Text, window.TextBox4.Text})
+        window.TextBox16.Text = ""
+        CollectionAssert.AreEqual({"Missing Data"}, Messages(Sub() window.Button5.PerformClick()))
+        window.Button15.PerformClick()
+        Assert.AreEqual({"m", "kN/sq.m", "kN/cu.m", "kN/cu.m", "m", "m"},
+                        {window.Label15.Text, window.Label27.Text, window.Label28.Text, window.Label29.Text, window.Label22.Text, window.Label24.Text})
+        window.Button16.PerformClick()
+        Assert.AreEqual({"ft", "lbs/sq.ft", "lbs/cu.ft", "lbs/cu.ft", "ft", "ft"},
+                        {window.Label15.Text, window.Label27.Text, window.Label28.Text, window.Label29.Text, window.Label22.Text, window.Label24.Text})
+    End Sub
+
+    <Test> Public Sub ExportDataCopiesTheFactorsOfSafety()
+        File.WriteAllLines("c:\dipanalystdat\fs.txt", {"1.67", "3.36"})
+        Dim window = Slope("1000")
+        Dim saved = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button9.PerformClick(), saved))
+        CollectionAssert.AreEqual({"1.67", "3.36"}, File.ReadAllLines(saved))
+        File.Delete(saved)
+    End Sub
 End Class
