@@ -74,6 +74,14 @@ Public Class Form1
         Dim intdata As New System.IO.StreamWriter("C:\dipanalystdat\intdata.txt")
         Dim intdata1 As New System.IO.StreamWriter("C:\dipanalystdat\intdata1.txt")
         Dim wi As New System.IO.StreamWriter("C:\dipanalystdat\wi.txt")
+        ' Each row's scan-line weight, worked out once; with weighting off no scan line is read
+        ' and every weight is 0.
+        Dim weights(DataGridView1.RowCount - 2) As Double
+        If CheckBox1.Checked = True Then
+            For i = 0 To DataGridView1.RowCount - 2
+                weights(i) = ScanLineWeight(i)
+            Next i
+        End If
         count = 0
         sumw = 0
         For i = 0 To DataGridView1.RowCount - 3
@@ -83,8 +91,8 @@ Public Class Form1
                 d11 = CDbl(DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value) * (Math.PI / 180)
                 d12 = CDbl(DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value) * (Math.PI / 180)
                 ' The same cross product and quadrant table as the stereonet's Intersections mode.
-                ' Parallel planes give a zero vector: the plunge is NaN and the trend keeps the
-                ' previous pair's value.
+                ' A vector that comes out exactly zero (two horizontal planes) gives a NaN plunge,
+                ' and a vector with a zero component keeps the previous pair's trend.
                 ax = -1 * (Math.Cos(a11) * Math.Sin(a12) * Math.Cos(d12)) + (Math.Cos(a12) * Math.Cos(d11) * Math.Sin(d12))
                 ay = -1 * (Math.Sin(a11) * Math.Sin(a12) * Math.Cos(d12)) + (Math.Cos(a12) * Math.Sin(d11) * Math.Sin(d12))
                 az = -1 * (Math.Sin(a11) * Math.Sin(a12) * Math.Cos(d11) * Math.Sin(d12)) + (Math.Cos(a11) * Math.Sin(a12) * Math.Sin(d11) * Math.Sin(d12))
@@ -108,11 +116,7 @@ Public Class Form1
                     dipdir = -1 * dipdir1
                 End If
 
-                ' With weighting off no scan line is read and every weight is 0.
-                weight = 0
-                If CheckBox1.Checked = True Then
-                    weight = ScanLineWeight(i) * ScanLineWeight(j)
-                End If
+                weight = weights(i) * weights(j)
                 intdata.WriteLine(dipdir)
                 intdata1.WriteLine(plunge1)
                 wi.WriteLine(weight)
