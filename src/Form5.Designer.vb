@@ -107,7 +107,7 @@ Partial Class Form5
         '
         'TextBox2
         '
-        Me.TextBox2.Location = New System.Drawing.Point(285, 494)
+        Me.TextBox2.Location = New System.Drawing.Point(270, 494)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(220, 20)
         Me.TextBox2.TabIndex = 6
@@ -336,8 +336,7 @@ Partial Class Form5
         '
         'Form5
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(720, 515)
         Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.TextBox13)

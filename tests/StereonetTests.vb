@@ -42,6 +42,33 @@ Public Class StereonetTests
         Assert.AreEqual(Color.White.ToArgb(), Colour(net, 315, 285))
     End Sub
 
+    ''' <summary>
+    ''' Each label that the code draws at a box's Location lies wholly inside the 510x510 bitmap,
+    ''' measured in the font it is drawn with, and has black pixels in it.
+    ''' </summary>
+    <Test> Public Sub IndexLabelsAndTitleLieWhollyOnTheNet()
+        DataEntry(New Double(,) {{180, 60, 1}, {120, 55, 1}, {240, 55, 1}, {10, 80, 1}, {90, 20, 1}}, "180", "70").Button9.PerformClick()
+        Dim net = Plot(Forms.Form5.RadioButton7)
+        Dim onNet = Sub(box As TextBox, text As String, font As Font)
+                        Dim image = CType(net.PictureBox1.Image, Bitmap)
+                        Dim size As SizeF
+                        Using g = Graphics.FromImage(image)
+                            size = g.MeasureString(text, font)
+                        End Using
+                        Dim label = Rectangle.Ceiling(New RectangleF(box.Location, size))
+                        Assert.IsTrue(New Rectangle(0, 0, 510, 510).Contains(label), text & " at " & label.ToString())
+                        CollectionAssert.IsNotEmpty(Pixels(image.Clone(label, image.PixelFormat), Color.Black), text)
+                    End Sub
+        Const Title = "Lower Hemisphere-Equal Angle Projection"
+        onNet(net.TextBox12, "Wedge Failure Index=0.3", net.TextBox6.Font)
+        onNet(net.TextBox14, "Intersection Plunges", net.TextBox6.Font)
+        onNet(net.TextBox2, Title, net.TextBox2.Font)
+        Plot(net.RadioButton3)
+        onNet(net.TextBox12, "Toppling Failure Index=0.2", net.TextBox6.Font)
+        onNet(net.TextBox15, "Plane Failure Index=0.2", net.TextBox6.Font)
+        onNet(net.TextBox2, Title, net.TextBox2.Font)
+    End Sub
+
     <Test> Public Sub PlotRefusesEmptyNonNumericAndInvalidRows()
         Dim page = DataEntry(New Double(,) {{120, 50, 1}, {240, 50, 1}})
         Dim net = Forms.Form5
