@@ -5,6 +5,8 @@
 Public Class StereonetTests
     Inherits UiTest
 
+    Private Const Title = "Lower Hemisphere-Equal Angle Projection"
+
     Private Shared Function Plot(ByVal mode As RadioButton) As DipAnalyst.Form5
         Forms.Form5.Show()
         mode.Checked = True
@@ -15,6 +17,21 @@ Public Class StereonetTests
     Private Shared Function Colour(ByVal net As DipAnalyst.Form5, ByVal x As Integer, ByVal y As Integer) As Integer
         Return CType(net.PictureBox1.Image, Bitmap).GetPixel(x, y).ToArgb()
     End Function
+
+    ''' <summary>
+    ''' Asserts that a label drawn at a box's Location, measured in the font it is drawn with, lies
+    ''' wholly inside the 510x510 bitmap and has black pixels in it.
+    ''' </summary>
+    Private Shared Sub LabelOnNet(ByVal net As DipAnalyst.Form5, ByVal box As TextBox, ByVal text As String, ByVal font As Font)
+        Dim image = CType(net.PictureBox1.Image, Bitmap)
+        Dim size As SizeF
+        Using g = Graphics.FromImage(image)
+            size = g.MeasureString(text, font)
+        End Using
+        Dim label = Rectangle.Ceiling(New RectangleF(box.Location, size))
+        Assert.IsTrue(New Rectangle(0, 0, 510, 510).Contains(label), text & " at " & label.ToString())
+        CollectionAssert.IsNotEmpty(Pixels(image.Clone(label, image.PixelFormat), Color.Black), text)
+    End Sub
 
     <Test> Public Sub PlotsEachModeOfTheNet()
         DataEntry(New Double(,) {{120, 50, 3}, {240, 50, 1}, {0, 70, 1}, {170, 40, 1}, {0, 0, 1}}).Button9.PerformClick()
@@ -30,6 +47,10 @@ Public Class StereonetTests
         ' 170/40 slides and 000/70 topples: one row in five each.
         Plot(net.RadioButton3)
         Assert.AreEqual({"Plane Failure Index=0.2", "Toppling Failure Index=0.2"}, {net.TextBox15.Text, net.TextBox12.Text})
+        ' The indices and the title lie wholly on the net, in the font that the form has here.
+        LabelOnNet(net, net.TextBox15, net.TextBox15.Text, net.TextBox6.Font)
+        LabelOnNet(net, net.TextBox12, net.TextBox12.Text, net.TextBox6.Font)
+        LabelOnNet(net, net.TextBox2, Title, net.TextBox2.Font)
         Plot(net.RadioButton4)
         Assert.AreEqual({"N=5", "Poles"}, {net.TextBox6.Text, net.TextBox13.Text})
         ' The four pairs with the horizontal plane meet it in a horizontal line, which is not drawn.
@@ -38,35 +59,11 @@ Public Class StereonetTests
         ' The calculator's ten lines, three of which (pairs 1-2, 1-4, 2-4) can slide.
         Plot(net.RadioButton7)
         Assert.AreEqual({"N=10", "Wedge Failure Index=0.3"}, {net.TextBox6.Text, net.TextBox12.Text})
+        LabelOnNet(net, net.TextBox12, net.TextBox12.Text, net.TextBox6.Font)
+        LabelOnNet(net, net.TextBox14, net.TextBox14.Text, net.TextBox6.Font)
+        LabelOnNet(net, net.TextBox2, Title, net.TextBox2.Font)
         net.Button4.PerformClick()
         Assert.AreEqual(Color.White.ToArgb(), Colour(net, 315, 285))
-    End Sub
-
-    ''' <summary>
-    ''' Each label that the code draws at a box's Location lies wholly inside the 510x510 bitmap,
-    ''' measured in the font it is drawn with, and has black pixels in it.
-    ''' </summary>
-    <Test> Public Sub IndexLabelsAndTitleLieWhollyOnTheNet()
-        DataEntry(New Double(,) {{180, 60, 1}, {120, 55, 1}, {240, 55, 1}, {10, 80, 1}, {90, 20, 1}}, "180", "70").Button9.PerformClick()
-        Dim net = Plot(Forms.Form5.RadioButton7)
-        Dim onNet = Sub(box As TextBox, text As String, font As Font)
-                        Dim image = CType(net.PictureBox1.Image, Bitmap)
-                        Dim size As SizeF
-                        Using g = Graphics.FromImage(image)
-                            size = g.MeasureString(text, font)
-                        End Using
-                        Dim label = Rectangle.Ceiling(New RectangleF(box.Location, size))
-                        Assert.IsTrue(New Rectangle(0, 0, 510, 510).Contains(label), text & " at " & label.ToString())
-                        CollectionAssert.IsNotEmpty(Pixels(image.Clone(label, image.PixelFormat), Color.Black), text)
-                    End Sub
-        Const Title = "Lower Hemisphere-Equal Angle Projection"
-        onNet(net.TextBox12, "Wedge Failure Index=0.3", net.TextBox6.Font)
-        onNet(net.TextBox14, "Intersection Plunges", net.TextBox6.Font)
-        onNet(net.TextBox2, Title, net.TextBox2.Font)
-        Plot(net.RadioButton3)
-        onNet(net.TextBox12, "Toppling Failure Index=0.2", net.TextBox6.Font)
-        onNet(net.TextBox15, "Plane Failure Index=0.2", net.TextBox6.Font)
-        onNet(net.TextBox2, Title, net.TextBox2.Font)
     End Sub
 
     <Test> Public Sub PlotRefusesEmptyNonNumericAndInvalidRows()
