@@ -51,6 +51,9 @@ Public Class Form1
             If TextBox5.Text = String.Empty Or TextBox6.Text = String.Empty Then
                 MsgBox("Enter scan line trend and plunge!")
                 Exit Sub
+            ElseIf Not IsNumeric(TextBox5.Text) Or Not IsNumeric(TextBox6.Text) Then
+                MsgBox("Enter numeric values for scan line trend and plunge!")
+                Exit Sub
             ElseIf TextBox5.Text > 360 Or TextBox5.Text < 0 Or TextBox6.Text < 0 Or TextBox6.Text > 90 Then
                 MsgBox("Invalid scan line trend and plunge!")
                 Exit Sub

@@ -19,8 +19,8 @@ Public Class Form2
         Dim d, dipdif, alpha1rad, alpha, alpharad, betarad, beta0rad, betasrad, diprad, diprad1, psiavg, dsravg As Double
 
         ' Checked box means scanline weighting is on, and Form1.TextBox8 becomes the divisor ts8
-        ' used for each wedge weight.
-        If Form1.TextBox8.Text = 0 And Form1.CheckBox1.Checked = True Then
+        ' used for each wedge weight. TextBox7 and TextBox8 are read as numbers in any case.
+        If Not IsNumeric(Form1.TextBox7.Text) Or Not IsNumeric(Form1.TextBox8.Text) OrElse (Form1.TextBox8.Text = 0 And Form1.CheckBox1.Checked = True) Then
             MsgBox("Refresh Discontinuity Intersection Calculator")
             Exit Sub
         End If
@@ -33,6 +33,9 @@ Public Class Form2
 
             If Form1.TextBox5.Text = String.Empty Or Form1.TextBox6.Text = String.Empty Then
                 MsgBox("Enter scan line trend and plunge!")
+                Exit Sub
+            ElseIf Not IsNumeric(Form1.TextBox5.Text) Or Not IsNumeric(Form1.TextBox6.Text) Then
+                MsgBox("Enter numeric values for scan line trend and plunge!")
                 Exit Sub
             ElseIf Form1.TextBox5.Text > 360 Or Form1.TextBox5.Text < 0 Or Form1.TextBox6.Text < 0 Or Form1.TextBox6.Text > 90 Then
                 MsgBox("Invalid scan line trend and plunge!")
@@ -123,6 +126,7 @@ Public Class Form2
         intdata = New System.IO.StreamReader("C:\dipanalystdat\intdata.txt")
         intdata1 = New System.IO.StreamReader("C:\dipanalystdat\intdata1.txt")
         winda = New System.IO.StreamReader("C:\dipanalystdat\wi.txt")
+        Try
         ts7 = CDbl(Form1.TextBox7.Text)
         ts8 = CDbl(Form1.TextBox8.Text)
 
@@ -168,18 +172,21 @@ Public Class Form2
             End If
 
             ' The divisor is n(n-1)/2 for n data rows, so it assumes one intersection line per
-            ' pair of rows. For example, 5 rows give 10 lines at 10% each.
-            ProgressBar1.Value = (d / (((Math.Pow(Form1.DataGridView1.RowCount - 1, 2) - (Form1.DataGridView1.RowCount - 1)) * 0.5)) * 100)
+            ' pair of rows. For example, 5 rows give 10 lines at 10% each. A file with more lines
+            ' than the grid has pairs stops the bar at 100.
+            ProgressBar1.Value = Math.Min(100, (d / (((Math.Pow(Form1.DataGridView1.RowCount - 1, 2) - (Form1.DataGridView1.RowCount - 1)) * 0.5)) * 100))
 
         Loop
-        ' An empty intdata file leaves d at 0, and 0/0 gives NaN.
-        sumw = System.Math.Round(alphadt / d, 2)
+        ' An empty intdata file leaves d and alphadt at 0, and the index 0.
+        sumw = System.Math.Round(alphadt / Math.Max(d, 1), 2)
         Me.TextBox5.Text = sumw
 
 
+        Finally
         intdata.Close()
         intdata1.Close()
         winda.Close()
+        End Try
 
 
         sump = 0
@@ -282,6 +289,8 @@ Public Class Form2
 
 
                 beta1 = Math.Abs(beta * (180 / Math.PI))
+                ' A limit above 90 (a face flatter than the friction angle) is kept, so nothing topples.
+                If betarad > 90 Then beta1 = betarad
                 If Not Form1.CheckBox1.Checked Then
                     ' The raw azimuth difference is not folded. 150-210 keeps joints dipping into
                     ' the slope within 30° of directly opposite.

@@ -13,8 +13,8 @@ Public Class Form3
 
     Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' TextBox8 becomes the divisor inttotal when the scan line is used, so a zero there is
-        ' refused.
-        If Form1.TextBox8.Text = 0 And Form1.CheckBox1.Checked = True Then
+        ' refused. TextBox7 and TextBox8 are read as numbers in any case.
+        If Not IsNumeric(Form1.TextBox7.Text) Or Not IsNumeric(Form1.TextBox8.Text) OrElse (Form1.TextBox8.Text = 0 And Form1.CheckBox1.Checked = True) Then
             MsgBox("Refresh Discontinuity Intersection Calculator")
             Exit Sub
         End If
@@ -30,6 +30,9 @@ Public Class Form3
         If Form1.CheckBox1.Checked = True Then
             If Form1.TextBox5.Text = String.Empty Or Form1.TextBox6.Text = String.Empty Then
                 MsgBox("Enter scan line trend and plunge!")
+                Exit Sub
+            ElseIf Not IsNumeric(Form1.TextBox5.Text) Or Not IsNumeric(Form1.TextBox6.Text) Then
+                MsgBox("Enter numeric values for scan line trend and plunge!")
                 Exit Sub
             ElseIf Form1.TextBox5.Text > 360 Or Form1.TextBox5.Text < 0 Or Form1.TextBox6.Text < 0 Or Form1.TextBox6.Text > 90 Then
                 MsgBox("Invalid scan line trend and plunge!")
@@ -137,9 +140,9 @@ Public Class Form3
             ' The three files are read in step: line n of each holds the trend, plunge and weight
             ' of the same intersection. They are reopened for each slope angle so every pass
             ' starts at the first line.
-            Dim strm As New StreamReader("C:\dipanalystdat\intdata.txt")
-            Dim strm1 As New StreamReader("C:\dipanalystdat\intdata1.txt")
-            Dim strm3 As New StreamReader("C:\dipanalystdat\wi.txt")
+            Using strm As New StreamReader("C:\dipanalystdat\intdata.txt"), _
+                strm1 As New StreamReader("C:\dipanalystdat\intdata1.txt"), _
+                strm3 As New StreamReader("C:\dipanalystdat\wi.txt")
             Dim count As Double = 0
             Dim WI_Parallel_Count As Double = 0
             Dim dipdir2, dip2 As Double
@@ -199,16 +202,17 @@ Public Class Form3
 
 
             Dim PI_Parallel As Double
-            ' An empty intdata.txt leaves count at 0, and the index becomes NaN.
-            PI_Parallel = WI_Parallel_Count / count
+            ' An empty intdata.txt leaves count and the index at 0.
+            PI_Parallel = WI_Parallel_Count / Math.Max(count, 1)
 
-            ' The bar reaches 100 only when i equals slper2.
-            ProgressBar1.Value = (i / slper2) * 100
+            ' The bar reaches 100 only when i equals slper2; a range ending at 0 shows 100.
+            ProgressBar1.Value = If(slper2 = 0, 100, (i / slper2) * 100)
 
             Chart1.Series.Item("Wedge Failure Index").Points.AddXY(i, PI_Parallel)
             strm.Close()
             strm1.Close()
             strm3.Close()
+            End Using
         Next i
 
 
@@ -316,6 +320,8 @@ Public Class Form3
                 dsla = dasla * Math.PI / 180
                 Alpha3 = Math.Atan(Math.Tan(dsla) * (Math.Cos(Math.Abs(dird3))))
                 P_D3 = Math.Abs(Alpha3 * 180 / Math.PI)
+                ' A limit above 90 (a face flatter than the friction angle) is kept, so nothing topples.
+                If dasla > 90 Then P_D3 = dasla
 
                 If Form1.CheckBox1.Checked = False Then
                     ' The dip direction must lie 150 to 210 degrees from the slope azimuth, taken

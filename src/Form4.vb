@@ -36,8 +36,8 @@ Public Class Form4
         Dim objStreamReader, objStreamReader1, objStreamReader2 As StreamReader
         Dim k, s As Integer
         ' TextBox8 is the divisor for the wedge weight further down, so it must not be zero while
-        ' the scan line correction is on.
-        If Form1.TextBox8.Text = 0 And Form1.CheckBox1.Checked = True Then
+        ' the scan line correction is on. TextBox7 and TextBox8 are read as numbers in any case.
+        If Not IsNumeric(Form1.TextBox7.Text) Or Not IsNumeric(Form1.TextBox8.Text) OrElse (Form1.TextBox8.Text = 0 And Form1.CheckBox1.Checked = True) Then
             MsgBox("Refresh Discontinuity Intersection Calculator")
             Exit Sub
         End If
@@ -56,6 +56,9 @@ Public Class Form4
         If Form1.CheckBox1.Checked = True Then
             If Form1.TextBox5.Text = String.Empty Or Form1.TextBox6.Text = String.Empty Then
                 MsgBox("Enter scan line trend and plunge!")
+                Exit Sub
+            ElseIf Not IsNumeric(Form1.TextBox5.Text) Or Not IsNumeric(Form1.TextBox6.Text) Then
+                MsgBox("Enter numeric values for scan line trend and plunge!")
                 Exit Sub
             ElseIf Form1.TextBox5.Text > 360 Or Form1.TextBox5.Text < 0 Or Form1.TextBox6.Text < 0 Or Form1.TextBox6.Text > 90 Then
                 MsgBox("Invalid scan line trend and plunge!")
@@ -173,6 +176,7 @@ Public Class Form4
             objStreamReader = New StreamReader("C:\dipanalystdat\intdata.txt")
             objStreamReader1 = New StreamReader("C:\dipanalystdat\intdata1.txt")
             objStreamReader2 = New StreamReader("C:\dipanalystdat\wi.txt")
+            Try
             failureindexfirstty11 = 0
             failureindexfirstty12 = 0
 
@@ -231,17 +235,19 @@ Public Class Form4
 
             Loop
 
-            ' This is the share of records that count. An empty intdata.txt gives 0/0, which is
-            ' NaN.
-            failureindexscanline = failureindexfirstty12 / failureindexfirstty11
+            ' This is the share of records that count. An empty intdata.txt gives 0.
+            failureindexscanline = failureindexfirstty12 / Math.Max(failureindexfirstty11, 1)
 
-            ' The bar shows the azimuth as a percentage of the end value; 90 out of 180 gives 50.
-            ProgressBar1.Value = slazerotodegree / slavalue1 * 100
+            ' The bar shows the azimuth as a percentage of the end value; 90 out of 180 gives 50. A
+            ' range ending at 0 shows 100.
+            ProgressBar1.Value = If(slavalue1 = 0, 100, slazerotodegree / slavalue1 * 100)
             Chart1.Series("Wedge Failure Index").Points.AddXY(slazerotodegree, failureindexscanline)
+            Finally
             objStreamReader.Close()
 
             objStreamReader1.Close()
             objStreamReader2.Close()
+            End Try
         Next
 
         For slazerotodegree = slavalue To slavalue1 Step 30
@@ -354,6 +360,8 @@ Public Class Form4
                 Dim gama2 As Double = Math.Atan(Math.Tan(DD) * Math.Cos(Math.Abs(CSLAMINUSDIPDIRECTION)))
                 Dim gama3 As Double
                 gama3 = Math.Abs(gama2 * (180 / Math.PI))
+                ' A limit above 90 (a face flatter than the friction angle) is kept, so nothing topples.
+                If 90 + friction - SLA > 90 Then gama3 = 90 + friction - SLA
                 If Form1.CheckBox1.Checked = False Then
                     ' No wrap is needed for this test because 150–210 is centred on 180. If the
                     ' raw gap lies in that band, so does 360 minus the gap.

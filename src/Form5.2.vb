@@ -15,7 +15,7 @@ Partial Public Class Form5
         ' Cancelling the dialog writes nothing.
         If myresult = DialogResult.OK Then
             SaveFileDialog1.Filter = "bitmap file(*.bmp)|*.bmp"
-            PictureBox1.Image.Save(SaveFileDialog1.FileName)
+            PictureBox1.Image.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
 
         End If
     End Sub
@@ -95,6 +95,8 @@ Partial Public Class Form5
         If Me.CheckBox1.Checked Then
             jch = (Form1.TextBox5.Text = String.Empty) Or (Form1.TextBox6.Text = String.Empty)
             If jch Then MsgBox("Enter scan line trend and plunge in 'Data Entry Page'!") : Exit Sub
+            jch = Not IsNumeric(Form1.TextBox5.Text) Or Not IsNumeric(Form1.TextBox6.Text)
+            If jch Then MsgBox("Enter numeric values for scan line trend and plunge!") : Exit Sub
             ' The text is compared as numbers. Trend must lie in 0–360 and plunge in 0–90.
             jch = (Form1.TextBox5.Text > 360 Or Form1.TextBox5.Text < 0) Or (Form1.TextBox6.Text < 0 Or Form1.TextBox6.Text > 90)
             If jch Then MsgBox("Invalid scan line trend and plunge!") : Exit Sub
@@ -111,8 +113,11 @@ Partial Public Class Form5
 
         wid = Math.Abs(d3 - d1)
         len = Math.Abs(d4 - d2)
+        d1 = Math.Min(d1, d3)
+        d2 = Math.Min(d2, d4)
 
-        ' Centre of the selection rectangle. Width and height are taken as absolute values.
+        ' Centre of the selection rectangle, from its upper-left corner. Width and height are taken
+        ' as absolute values.
         n1 = CInt(Math.Abs(d1 + wid / 2))
         n2 = CInt(Math.Abs(d2 + len / 2))
         g.DrawEllipse(System.Drawing.Pens.Red, d1, d2, wid, len)
@@ -295,9 +300,9 @@ Partial Public Class Form5
 
                 ' Atan only spans −90° to 90°, so the signs of the x and y components shift the
                 ' trend below. A component of exactly zero matches no branch.
-                iPx = CShort(180 / 3.14 * Math.Atan(dpplaney / dpplanex))
+                iPx = CShort(180 / Math.PI * Math.Atan(dpplaney / dpplanex))
 
-                iPy = CShort(180 / 3.14 * Math.Asin(dpplanev))
+                iPy = CShort(180 / Math.PI * Math.Asin(dpplanev))
 
                 If dpplanex > 0 And dpplaney > 0 Then
                     iPx = iPx + 180
@@ -342,6 +347,8 @@ Partial Public Class Form5
         g.DrawString("W", Me.TextBox6.Font, MyBrush, 3, 238)
         g.DrawString("E", Me.TextBox6.Font, MyBrush, 472, 238)
         g.DrawString("S", Me.TextBox6.Font, MyBrush, 238, 474)
+        ' A selection with no pole in it gives no set.
+        If k = 0 Then MsgBox("Make a Selection!!") : Exit Sub
         Form6.Show()
         Form6.TextBox1.Text = Form1.TextBox1.Text
         Form6.TextBox2.Text = Form1.TextBox2.Text

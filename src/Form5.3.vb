@@ -31,6 +31,9 @@ Partial Public Class Form5
             If Form1.TextBox5.Text = String.Empty Or (Form1.TextBox6.Text = String.Empty) Then
                 MsgBox("Enter scan line trend and plunge in 'Data Entry Page'!")
                 Exit Sub
+            ElseIf Not IsNumeric(Form1.TextBox5.Text) Or Not IsNumeric(Form1.TextBox6.Text) Then
+                MsgBox("Enter numeric values for scan line trend and plunge!")
+                Exit Sub
             ElseIf Form1.TextBox5.Text > 360 Or Form1.TextBox5.Text < 0 Or Form1.TextBox6.Text < 0 Or Form1.TextBox6.Text > 90 Then
                 MsgBox("Invalid scan line trend and plunge!")
                 Exit Sub
@@ -509,6 +512,8 @@ Partial Public Class Form5
                     SlopeWedgeAlpha1 = Atan(Tan(psi_rad1) * Cos(Abs(l_rad)))
 
                     SlopeWedgePhi1 = Abs(SlopeWedgeAlpha1 * 57.29577951308232)
+                    ' A limit above 90 (a face flatter than the friction angle) is kept, so nothing topples.
+                    If psi_rad > 90 Then SlopeWedgePhi1 = psi_rad
 
                     If CheckBox1.Checked = False Then
                         ' This test uses the raw difference, not a folded one. For two angles
@@ -1868,8 +1873,9 @@ Partial Public Class Form5
             PictureBox1.Image = Bitmap1
 
             ' With weighting on, TextBox8 supplies the summed weight used as a divisor below.
-            ' A 0 there stops the Sub before any file is opened.
-            If CheckBox1.Checked = True And Form1.TextBox8.Text = 0 Then
+            ' A 0 there, or a TextBox7 or TextBox8 that is not a number, stops the Sub before any
+            ' file is opened.
+            If Not IsNumeric(Form1.TextBox7.Text) Or Not IsNumeric(Form1.TextBox8.Text) OrElse (CheckBox1.Checked = True And Form1.TextBox8.Text = 0) Then
                 MsgBox("Refresh Discontinuity Intersection Calculator")
                 Exit Sub
             End If
@@ -1895,6 +1901,7 @@ Partial Public Class Form5
                 ' all three need the same line count.
                 Dim intdata1 As New StreamReader("C:\dipanalystdat\intdata1.txt")
                 Dim wi As New StreamReader("C:\dipanalystdat\wi.txt")
+                Try
 
                 Do Until intdata.Peek() = -1
                     int_trend = intdata.ReadLine()
@@ -1961,19 +1968,21 @@ Partial Public Class Form5
 
                     ' Progress is ct over the pair count n(n − 1)/2 of the current grid, with
                     ' n = RowCount − 1. It reaches 100 when the file holds exactly one line
-                    ' per pair.
-                    ProgressBar1.Value = ct / (((Form1.DataGridView1.RowCount - 1) ^ 2 - (Form1.DataGridView1.RowCount - 1)) * 0.5) * 100
+                    ' per pair, and stays there when it holds more.
+                    ProgressBar1.Value = Min(100, ct / (((Form1.DataGridView1.RowCount - 1) ^ 2 - (Form1.DataGridView1.RowCount - 1)) * 0.5) * 100)
                 Loop
 
                 ' Wedge Failure Index
-                wfi = Round(sum / ct, 2)
+                wfi = Round(sum / Max(ct, 1), 2)
                 ' The wedge index is the weighted count over the lines read, rounded to two
-                ' places in a Single: 4 of 10 gives 0.4. An empty intdata.txt leaves ct at 0
-                ' and the index NaN.
+                ' places in a Single: 4 of 10 gives 0.4. An empty intdata.txt leaves ct and the
+                ' index at 0.
                 TextBox12.Text = "Wedge Failure Index=" & wfi
+                Finally
                 intdata.Close()
                 intdata1.Close()
                 wi.Close()
+                End Try
             End If
 
             'Drawing Line of Intersection

@@ -79,12 +79,15 @@ Partial Public Class Form5
         azis = TextBox3.Text
         a = Math.Abs(x1 - akt)
         b = Math.Abs(y1 - azis)
+        akt = Math.Min(akt, x1)
+        azis = Math.Min(azis, y1)
         'drawing of selection elepsed for area mean
         Dim X As Integer = Math.Abs(akt + a / 2)
         Dim y2 As Integer = Math.Abs(azis + b / 2)
 
-        ' The ellipse always extends right and down from the press point by the absolute drag
-        ' sizes. The test below uses the same box, with centre (akt + a/2, azis + b/2).
+        ' The ellipse extends right and down from the upper-left corner of the dragged box, by
+        ' the absolute drag sizes. The test below uses the same box, with centre (akt + a/2,
+        ' azis + b/2).
         grafik.DrawEllipse(Pens.Red, akt, azis, a, b)
         ' Stops at RowCount - 2, so the last grid row is never read. With 11 rows, i runs 0 to 9
         ' and ends at 10.
@@ -183,12 +186,12 @@ Partial Public Class Form5
                 hesap2 = (1 / Math.Sqrt(r)) * teta 'mean of east 
                 doc = (1 / Math.Sqrt(r)) * dSum 'mean of down
                 ' Both angles are rounded to whole degrees by the Short conversion.
-                gun = 180 / 3.14 * Math.Atan(hesap2 / hesap)
+                gun = 180 / Math.PI * Math.Atan(hesap2 / hesap)
                 ' Each branch gives the direction 180 degrees from the resultant's azimuth. If the
                 ' atan is 30 in the north-east quarter, it shows 210; if it is -30 with north < 0
                 ' and east > 0, it shows 330. When either sum is exactly 0, no branch matches and
                 ' the old text stays.
-                baslik = 180 / 3.14 * Math.Asin(doc)
+                baslik = 180 / Math.PI * Math.Asin(doc)
                 'determination of mean dip direction
                 If hesap > 0 And hesap2 > 0 Then
                     TextBox7.Text = "Mean Dip Direction=" + (gun + 180).ToString
@@ -259,9 +262,9 @@ Partial Public Class Form5
         grafik.Clear(Color.White) 'background will change to white
 
         If e.X <> 244 Or e.Y <> 244 Then
-            baslik = 180 / 3.14 * Math.Atan((e.X - 244) / (244 - e.Y))
+            baslik = 180 / Math.PI * Math.Atan((e.X - 244) / (244 - e.Y))
         End If
-        doc = 180 / 3.14 * Math.Atan(Math.Sqrt((e.X - 244) ^ 2 + (244 - e.Y) ^ 2) / 224)
+        doc = 180 / Math.PI * Math.Atan(Math.Sqrt((e.X - 244) ^ 2 + (244 - e.Y) ^ 2) / 224)
         FFF = 90 - 2 * doc
 
         ' A press exactly on the rim matches neither branch, so TextBox1 and TextBox3 keep their
@@ -356,10 +359,10 @@ Partial Public Class Form5
             ' The atan is rounded to whole degrees before the quarter offsets. Below the centre,
             ' -30 (east side) becomes 150 and 30 (west side) becomes 210. The upper-left offset
             ' turns the negative angle into the north-west quarter.
-            DipX = 180 / 3.14 * Math.Atan((e.X - 244) / (244 - e.Y))
+            DipX = 180 / Math.PI * Math.Atan((e.X - 244) / (244 - e.Y))
             ' DipY is the atan of distance / 224. Dip = 90 - 2 * DipY, so the centre reads 90, the
             ' rim reads 0 and a distance of 112 reads about 36.9.
-            DipY = 180 / 3.14 * Math.Atan(Math.Sqrt(Math.Pow((e.X - 244), 2) + Math.Pow((244 - e.Y), 2)) / 224)
+            DipY = 180 / Math.PI * Math.Atan(Math.Sqrt(Math.Pow((e.X - 244), 2) + Math.Pow((244 - e.Y), 2)) / 224)
 
             If Math.Pow((e.X - 244), 2) + Math.Pow((e.Y - 244), 2) < 224 * 224 Then
                 If e.X >= 244 And e.Y < 244 Then

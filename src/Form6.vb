@@ -193,6 +193,8 @@ Public Class Form6
                 leftRa = leftangle * Math.PI / 180
                 rightdip = Math.Atan(Math.Tan(leftRa) * Math.Cos(Math.Abs(angleRakeRa)))
                 rightdip1 = Math.Abs(rightdip * 180 / Math.PI)
+                ' A limit above 90 (a face flatter than the friction angle) is kept, so nothing topples.
+                If leftangle > 90 Then rightdip1 = leftangle
                 ' This range uses the raw difference between the azimuths, not the folded one. A
                 ' set is accepted when it dips roughly opposite the slope, within ±30°, and at
                 ' least as steeply as the reference dip.
@@ -358,6 +360,8 @@ Public Class Form6
         End If
         If va >= 1 Then
             MsgBox("Enter slope azimuth, slope angle, and friction angle!")
+        ElseIf Not IsNumeric(TextBox1.Text) Or Not IsNumeric(TextBox2.Text) Or Not IsNumeric(TextBox3.Text) Then
+            MsgBox("Enter numeric values for slope azimuth, slope angle, and friction angle!")
         ElseIf va = 0 Then
             For l0 = 0 To (Form1.DataGridView1.RowCount - 2)
                 JointsetAzi = Form1.DataGridView1.Rows(l0).Cells("DataGridViewTextBoxColumn1").Value

@@ -2,7 +2,7 @@ Imports System.IO
 Public Class Form9
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If Form1.TextBox8.Text = 0 And Form1.CheckBox1.Checked = True Then
+        If Not IsNumeric(Form1.TextBox7.Text) Or Not IsNumeric(Form1.TextBox8.Text) OrElse (Form1.TextBox8.Text = 0 And Form1.CheckBox1.Checked = True) Then
             MsgBox("Refresh Discontinuity Intersection Calculator")
         Else
             Chart1.Series.Item("Plane Failure Index").Points.Clear()
@@ -15,6 +15,10 @@ Public Class Form9
             If Form1.CheckBox1.Checked = True Then
                 If Form1.TextBox5.Text = String.Empty Or Form1.TextBox6.Text = String.Empty Then
                     MsgBox("Enter scan line trend and plunge in Data Entry Page!")
+                    Exit Sub
+                End If
+                If Not IsNumeric(Form1.TextBox5.Text) Or Not IsNumeric(Form1.TextBox6.Text) Then
+                    MsgBox("Enter numeric values for scan line trend and plunge!")
                     Exit Sub
                 End If
                 If Form1.TextBox5.Text > 360 Or Form1.TextBox5.Text < 0 Or Form1.TextBox6.Text < 0 Or Form1.TextBox6.Text > 90 Then
@@ -123,6 +127,7 @@ Public Class Form9
                 sys = New StreamReader("C:\dipanalystdat\intdata.txt")
                 sys1 = New StreamReader("C:\dipanalystdat\intdata1.txt")
                 sy = New StreamReader("C:\dipanalystdat\wi.txt")
+                Try
                 ntotal = 0
                 nwedge = 0
                 While sys.Peek <> -1
@@ -178,17 +183,19 @@ Public Class Form9
                 End While
 
                 Dim wip As Double
-                ' ntotal is zero when intdata.txt is empty, giving NaN.
-                wip = nwedge / ntotal
+                ' ntotal and the index are zero when intdata.txt is empty.
+                wip = nwedge / Math.Max(ntotal, 1)
 
                 ' fa rarely lands on faf, e.g. fai 5 and faf 30 plot 5, 15, 25 and the bar stops
-                ' at 83.
-                ProgressBar1.Value = fa / faf * 100
+                ' at 83. A range ending at 0 shows 100.
+                ProgressBar1.Value = If(faf = 0, 100, fa / faf * 100)
                 Chart1.Series("Wedge Failure Index").Points.AddXY(CDbl(fa), CDbl(wip))
 
+                Finally
                 sys.Close()
                 sys1.Close()
                 sy.Close()
+                End Try
             Next fa
 
             'Plotting planar failure data
@@ -288,6 +295,8 @@ Public Class Form9
                     ' Reduces the limit by the cosine of the joint's offset from dd.
                     trueangle = Math.Atan(Math.Tan(tfa) * Math.Cos(Math.Abs(asw)))
                     toplimit = Math.Abs(trueangle * 180 / Math.PI)
+                    ' A limit above 90 (a face flatter than the friction angle) is kept, so nothing topples.
+                    If diff > 90 Then toplimit = diff
 
                     If Form1.CheckBox1.Checked = False Then
                         ' The raw difference is not wrapped. Joints within 30 degrees of opposite

@@ -28,6 +28,11 @@ Public Class Plane
             TextBox12.Text = String.Empty Or TextBox14.Text = String.Empty Then
             MsgBox("Missing Data")
             Exit Sub
+        ElseIf Not IsNumeric(TextBox1.Text) Or Not IsNumeric(TextBox2.Text) Or Not IsNumeric(TextBox4.Text) Or Not IsNumeric(TextBox5.Text) Or _
+            Not IsNumeric(TextBox6.Text) Or Not IsNumeric(TextBox7.Text) Or Not IsNumeric(TextBox8.Text) Or Not IsNumeric(TextBox12.Text) Or _
+            Not IsNumeric(TextBox14.Text) Or Not IsNumeric(TextBox15.Text) Or Not IsNumeric(TextBox21.Text) Then
+            MsgBox("Non Numeric Value Entered")
+            Exit Sub
         Else
             Z = TextBox1.Text 'slope height
             dipdir = TextBox2.Text 'slope dip angle
@@ -341,9 +346,10 @@ Public Class Plane
         Chart1.Series("Factor of Safety Distribution").Points.Clear()
         Dim Fs As Double
         ' The writer is opened, and the file truncated, before any validation, so every Exit Sub
-        ' below closes it first. Keep that for any new exit. The folder c:\dipanalystdat must
-        ' already exist, because StreamWriter does not create folders.
-        Dim fOS As New IO.StreamWriter("c:\dipanalystdat\fs.txt")
+        ' below closes it first. Keep that for any new exit; the Using block also closes it when
+        ' an error ends the Sub. The folder c:\dipanalystdat must already exist, because
+        ' StreamWriter does not create folders.
+        Using fOS As New IO.StreamWriter("c:\dipanalystdat\fs.txt")
         Dim RockGamma, WaterGamma, friction, cohesion, dip, waterPerc, dipdir, t, dZ, dW, A, b, Z, X, R, Psi, W, U, V, cracDept, dAngle, dAz, dY, dAngleW, zw, c, dYw, AngleW, PsiAz, dZw, Ac As Double
         Dim counter, tcounter As Integer
         counter = 0
@@ -359,7 +365,20 @@ Public Class Plane
             MsgBox("Missing Data")
             fOS.Close()
             Exit Sub
+        ElseIf Not IsNumeric(TextBox1.Text) Or Not IsNumeric(TextBox2.Text) Or Not IsNumeric(TextBox5.Text) Or Not IsNumeric(TextBox6.Text) Or _
+            Not IsNumeric(TextBox7.Text) Or Not IsNumeric(TextBox8.Text) Or Not IsNumeric(TextBox12.Text) Or Not IsNumeric(TextBox14.Text) Or _
+            Not IsNumeric(TextBox15.Text) Then
+            MsgBox("Non Numeric Value Entered")
+            fOS.Close()
+            Exit Sub
         Else
+            For tcounter = 0 To Form1.DataGridView1.RowCount - 2
+                If Not IsNumeric(Form1.DataGridView1.Rows(tcounter).Cells("DataGridViewTextBoxColumn1").Value) Or Not IsNumeric(Form1.DataGridView1.Rows(tcounter).Cells("DataGridViewTextBoxColumn2").Value) Then
+                    MsgBox("Enter numeric values for Dip Direction and Dip!")
+                    fOS.Close()
+                    Exit Sub
+                End If
+            Next
             ' RowCount - 2 leaves out the last grid row, which is the blank new-row line when the
             ' grid allows adding rows. With no data rows the loop does not run and counter stays
             ' 0.
@@ -609,6 +628,8 @@ Public Class Plane
             Next
             If counter = 0 Then
                 MsgBox("No Discontinuity Can Cause Plane failure")
+                fOS.Close()
+                Exit Sub
             End If
 
             ' The writer must be closed so its buffered lines are flushed and the file can be
@@ -667,6 +688,7 @@ Public Class Plane
                 End If
             End If
         End If
+        End Using
 
 
     End Sub

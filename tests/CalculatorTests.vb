@@ -42,12 +42,12 @@ Public Class CalculatorTests
         Assert.AreEqual(22.3029, CDbl(page.TextBox8.Text), 0.0001)
     End Sub
 
-    Private Shared Function FailureIndices() As String()
+    Private Shared Function FailureIndices(Optional ByVal angle As String = "60", Optional ByVal friction As String = "30") As String()
         Dim indices = Forms.Form2
         indices.Show()
         indices.TextBox1.Text = "180"
-        indices.TextBox2.Text = "60"
-        indices.TextBox3.Text = "30"
+        indices.TextBox2.Text = angle
+        indices.TextBox3.Text = friction
         CollectionAssert.IsEmpty(Messages(Sub() indices.Button6.PerformClick()))
         Return {indices.TextBox4.Text, indices.TextBox5.Text, indices.TextBox6.Text}
     End Function
@@ -56,8 +56,21 @@ Public Class CalculatorTests
         Calculate(False)
         ' Plane: 170/40 alone; wedge: the lines of pairs 1-2, 1-4 and 2-4; toppling: 000/70 alone.
         CollectionAssert.AreEqual({"0.25", "0.5", "0.25"}, FailureIndices())
-        Calculate(True)
+        Dim page = Calculate(True)
         CollectionAssert.AreEqual({"0.2", "0.68", "0.14"}, FailureIndices())
+        ' The scan line and the weight sum are checked before they are read as numbers.
+        page.TextBox5.Text = "north"
+        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() Forms.Form2.Button6.PerformClick()))
+        page.TextBox8.Text = ""
+        CollectionAssert.AreEqual({"Refresh Discontinuity Intersection Calculator"}, Messages(Sub() Forms.Form2.Button6.PerformClick()))
+        ' A face flatter than the friction angle topples nothing: 90 + 40 - 10 = 120 is not folded to 60.
+        Calculate(False)
+        Assert.AreEqual("0", FailureIndices("10", "40")(2))
+        ' The six lines of four rows, read against a grid cut to one row, keep the progress bar in range.
+        For r = 1 To 3
+            page.DataGridView1.Rows.RemoveAt(1)
+        Next
+        Assert.AreEqual("0.5", FailureIndices()(1))
     End Sub
 
     <Test> Public Sub ParallelPlanesKeepTheirLineAndTheCountStaysOnePerPair()
@@ -77,6 +90,8 @@ Public Class CalculatorTests
         page.CheckBox1.Checked = True
         page.TextBox5.Text = ""
         CollectionAssert.AreEqual({"Enter scan line trend and plunge!"}, Messages(Sub() page.Button9.PerformClick()))
+        page.TextBox5.Text = "north"
+        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() page.Button9.PerformClick()))
         page.TextBox5.Text = "400"
         CollectionAssert.AreEqual({"Invalid scan line trend and plunge!"}, Messages(Sub() page.Button9.PerformClick()))
         page.CheckBox1.Checked = False

@@ -19,7 +19,8 @@ Public Class ChartTests
     End Function
 
     <Test> Public Sub Form3PlotsTheIndicesAgainstSlopeAngle()
-        Calculated().Button3.PerformClick()
+        Dim page = Calculated()
+        page.Button3.PerformClick()
         Dim window = Forms.Form3
         window.TextBox2.Text = "180"
         window.TextBox3.Text = "30"
@@ -30,10 +31,25 @@ Public Class ChartTests
         Assert.AreEqual("30=0 40=0.3333 50=0.5 60=0.5", Plotted(window.Chart1, "Wedge Failure Index"))
         Assert.AreEqual("30=0 40=0 50=0.25 60=0.25", Plotted(window.Chart1, "Plane Failure Index"))
         Assert.AreEqual("30=0 40=0 50=0.25 60=0.25", Plotted(window.Chart1, "Toppling Failure Index"))
+        ' A face flatter than the friction angle topples nothing: 90 + 40 - 10 = 120 is not folded to 60.
+        window.TextBox3.Text = "40"
+        window.TextBox1.Text = "10"
+        window.TextBox4.Text = "10"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button1.PerformClick()))
+        Assert.AreEqual("10=0", Plotted(window.Chart1, "Toppling Failure Index"))
+        ' The Data Entry Page's boxes are checked before they are read as numbers.
+        page.TextBox8.Text = ""
+        CollectionAssert.AreEqual({"Refresh Discontinuity Intersection Calculator"}, Messages(Sub() window.Button1.PerformClick()))
+        page.TextBox8.Text = "1"
+        page.CheckBox1.Checked = True
+        page.TextBox5.Text = "north"
+        page.TextBox6.Text = "0"
+        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() window.Button1.PerformClick()))
     End Sub
 
     <Test> Public Sub Form4PlotsTheIndicesAgainstSlopeAzimuth()
-        Calculated().Button4.PerformClick()
+        Dim page = Calculated()
+        page.Button4.PerformClick()
         Dim window = Forms.Form4
         window.TextBox1.Text = "60"
         window.TextBox3.Text = "30"
@@ -44,10 +60,28 @@ Public Class ChartTests
         ' 120/50 slides at 120, 170/40 at 150 and 180, 240/50 at 240; nothing within 20 degrees of 210.
         Assert.AreEqual("120=0.25 150=0.25 180=0.25 210=0 240=0.25", Plotted(window.Chart1, "Plane Failure Index"))
         Assert.AreEqual("120=0 150=0.25 180=0.25 210=0.25 240=0", Plotted(window.Chart1, "Toppling Failure Index"))
+        ' A face flatter than the friction angle topples nothing: 90 + 40 - 10 = 120 is not folded to 60.
+        window.TextBox1.Text = "10"
+        window.TextBox3.Text = "40"
+        window.TextBox2.Text = "180"
+        window.TextBox4.Text = "180"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button1.PerformClick()))
+        Assert.AreEqual("180=0", Plotted(window.Chart1, "Toppling Failure Index"))
+        ' A range of 0 to 0 plots its one azimuth.
+        window.TextBox2.Text = "0"
+        window.TextBox4.Text = "0"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button1.PerformClick()))
+        Assert.AreEqual("0=0", Plotted(window.Chart1, "Wedge Failure Index"))
+        page.TextBox8.Text = "1"
+        page.CheckBox1.Checked = True
+        page.TextBox5.Text = "north"
+        page.TextBox6.Text = "0"
+        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() window.Button1.PerformClick()))
     End Sub
 
     <Test> Public Sub Form9PlotsTheIndicesAgainstFrictionAngle()
-        Calculated().Button5.PerformClick()
+        Dim page = Calculated()
+        page.Button5.PerformClick()
         Dim window = Forms.Form9
         window.TextBox1.Text = "180"
         window.TextBox2.Text = "60"
@@ -58,6 +92,21 @@ Public Class ChartTests
         Assert.AreEqual("20=0.5 30=0.5 40=0 50=0", Plotted(window.Chart1, "Wedge Failure Index"))
         Assert.AreEqual("20=0.25 30=0.25 40=0.25 50=0", Plotted(window.Chart1, "Plane Failure Index"))
         Assert.AreEqual("20=0.25 30=0.25 40=0.25 50=0", Plotted(window.Chart1, "Toppling Failure Index"))
+        ' A friction angle above the face's topples nothing: 90 + 90 - 60 = 120 is not folded to 60.
+        window.TextBox3.Text = "90"
+        window.TextBox4.Text = "90"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button3.PerformClick()))
+        Assert.AreEqual("90=0", Plotted(window.Chart1, "Toppling Failure Index"))
+        ' A range of 0 to 0 plots its one friction angle.
+        window.TextBox3.Text = "0"
+        window.TextBox4.Text = "0"
+        CollectionAssert.IsEmpty(Messages(Sub() window.Button3.PerformClick()))
+        Assert.AreEqual("0=0.5", Plotted(window.Chart1, "Wedge Failure Index"))
+        page.TextBox8.Text = "1"
+        page.CheckBox1.Checked = True
+        page.TextBox5.Text = "north"
+        page.TextBox6.Text = "0"
+        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() window.Button3.PerformClick()))
     End Sub
 
     <Test> Public Sub ExportChartWritesTheDrawnChartAsABitmap()

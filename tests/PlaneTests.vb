@@ -40,6 +40,13 @@ Public Class PlaneTests
         CollectionAssert.IsEmpty(Messages(Sub() window.Button2.PerformClick()))
         CollectionAssert.AreEqual({"1.67", "1.65", "1.56", "2.02", "3.36"}, File.ReadAllLines("c:\dipanalystdat\fs.txt"))
         Assert.AreEqual("1.5=60 2.5=20 3.5=20", ChartTests.Plotted(window.Chart1, "Factor of Safety Distribution"))
+        ' A non-numeric box or grid cell is refused, and fs.txt is left closed.
+        window.TextBox1.Text = "high"
+        CollectionAssert.AreEqual({"Non Numeric Value Entered"}, Messages(Sub() window.Button2.PerformClick()))
+        window.TextBox1.Text = "50"
+        page.DataGridView1.Rows(3).Cells(1).Value = "steep"
+        CollectionAssert.AreEqual({"Enter numeric values for Dip Direction and Dip!"}, Messages(Sub() window.Button2.PerformClick()))
+        File.AppendAllText("c:\dipanalystdat\fs.txt", "")
     End Sub
 
     ''' <summary>
@@ -59,6 +66,9 @@ Public Class PlaneTests
             CollectionAssert.IsEmpty(Messages(Sub() window.Button1.PerformClick()))
             Assert.AreEqual(expected(i), window.TextBox13.Text, cases(i).Text)
         Next
+        window.TextBox1.Text = "high"
+        CollectionAssert.AreEqual({"Non Numeric Value Entered"}, Messages(Sub() window.Button1.PerformClick()))
+        window.TextBox1.Text = "50"
         ' A crack case needs exactly one crack position.
         window.RadioButton3.Checked = True
         window.CheckBox2.Checked = True

@@ -36,6 +36,10 @@ Public Class SetsTests
             "Joint Set No. = 3,Mean Dip Direction = 120,Mean Dip = 50,% = 25,Fisher's K = 30",
             "Joint Set No. = 4,Mean Dip Direction = 240,Mean Dip = 50,% = 25,Fisher's K = 40",
             "Plane Failure Sets", "1", "Toppling Failure Sets", "2", "Wedge Failure Sets", "1/3", "1/4", "3/4"}, Evaluated(table))
+        ' A face flatter than the friction angle topples nothing: 90 + 40 - 10 = 120 is not folded to 60.
+        table.TextBox2.Text = "10"
+        table.TextBox3.Text = "40"
+        CollectionAssert.AreEqual({"Toppling Failure Sets", "None"}, Evaluated(table).Skip(8).Take(2))
     End Sub
 
     <Test> Public Sub EvaluateWritesNoneUnderEmptyHeadingsAndRefusesBadRows()

@@ -45,6 +45,8 @@ Public Class SlipTests
         CollectionAssert.IsEmpty(Messages(Sub() sets.Button2.PerformClick()))
         ' The friction circle is drawn in green.
         Assert.That(Pixels(Forms.Form5.PictureBox1.Image, Color.Green).Count, [Is].GreaterThan(100))
+        sets.TextBox3.Text = "steep"
+        CollectionAssert.AreEqual({"Enter numeric values for slope azimuth, slope angle, and friction angle!"}, Messages(Sub() sets.Button2.PerformClick()))
     End Sub
 
     <Test> Public Sub CursorInTheNorthWestQuarterReadsItsAzimuth()

@@ -34,7 +34,8 @@ Public Class StereonetTests
     End Sub
 
     <Test> Public Sub PlotsEachModeOfTheNet()
-        DataEntry(New Double(,) {{120, 50, 3}, {240, 50, 1}, {0, 70, 1}, {170, 40, 1}, {0, 0, 1}}).Button9.PerformClick()
+        Dim page = DataEntry(New Double(,) {{120, 50, 3}, {240, 50, 1}, {0, 70, 1}, {170, 40, 1}, {0, 0, 1}})
+        page.Button9.PerformClick()
         Dim net = Forms.Form5
         ' The pole of 120/50 plunges 40 toward 300: 224 tan 25 = 104 px from the centre, at 154,192.
         Plot(net.RadioButton1)
@@ -64,6 +65,19 @@ Public Class StereonetTests
         LabelOnNet(net, net.TextBox2, Title, net.TextBox2.Font)
         net.Button4.PerformClick()
         Assert.AreEqual(Color.White.ToArgb(), Colour(net, 315, 285))
+        ' The ten lines of five rows, read against a grid cut to one row, keep the progress bar in range.
+        For r = 1 To 4
+            page.DataGridView1.Rows.RemoveAt(1)
+        Next
+        Plot(net.RadioButton7)
+        Assert.AreEqual("N=10", net.TextBox6.Text)
+        ' A face flatter than the friction angle topples nothing: 90 + 40 - 10 = 120 is not folded to 60.
+        page.DataGridView1.Rows(0).Cells(0).Value = "0"
+        page.DataGridView1.Rows(0).Cells(1).Value = "70"
+        page.TextBox2.Text = "10"
+        page.TextBox3.Text = "40"
+        Plot(net.RadioButton3)
+        Assert.AreEqual("Toppling Failure Index=0", net.TextBox12.Text)
     End Sub
 
     <Test> Public Sub PlotRefusesEmptyNonNumericAndInvalidRows()
@@ -98,8 +112,13 @@ Public Class StereonetTests
         CollectionAssert.IsEmpty(Messages(Sub() net.Button5.PerformClick()))
         net.CheckBox1.Checked = True
         CollectionAssert.IsEmpty(Messages(Sub() net.Button5.PerformClick()))
+        ' Dragged the other way, up and to the left, the same box selects the same poles.
+        Mouse(net.PictureBox1, "MouseDown", 290, 190)
+        Mouse(net.PictureBox1, "MouseClick", 200, 140)
+        Assert.AreEqual({"Mean Dip Direction=183", "Mean Dip=41", "Total Selected=3"}, {net.TextBox7.Text, net.TextBox8.Text, net.TextBox12.Text})
+        CollectionAssert.IsEmpty(Messages(Sub() net.Button5.PerformClick()))
         Dim rows = table.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value))).ToArray()
-        CollectionAssert.AreEqual({"1 183 41 60 48.5", "2 181 41 60 52.7"}, rows)
+        CollectionAssert.AreEqual({"1 183 41 60 48.5", "2 181 41 60 52.7", "3 181 41 60 52.7"}, rows)
         Assert.AreEqual({"180", "60", "30"}, {Forms.Form6.TextBox1.Text, Forms.Form6.TextBox2.Text, Forms.Form6.TextBox3.Text})
     End Sub
 
