@@ -34,6 +34,7 @@ Partial Public Class Form5
         Dim timage As Image
         timage = PictureBox1.Image
         e.Graphics.DrawEllipse(myPen, New Rectangle(20, 20, 448, 448))
+        myPen.Dispose()
 
 
     End Sub
@@ -44,6 +45,7 @@ Partial Public Class Form5
         Dim MyBitmap As Bitmap = New Bitmap(510, 510)
         Dim g As Graphics = Graphics.FromImage(MyBitmap)
         Dim MyBrush As SolidBrush = New SolidBrush(Color.Black)
+        If Me.PictureBox1.Image IsNot Nothing Then Me.PictureBox1.Image.Dispose()
         Me.PictureBox1.Image = MyBitmap
         g.Clear(Color.White)
         g.DrawString("Lower Hemisphere-Equal Angle Projection", Me.TextBox2.Font, MyBrush, Me.TextBox2.Location)
@@ -57,6 +59,8 @@ Partial Public Class Form5
         g.DrawString("W", Me.TextBox6.Font, MyBrush, 3, 238)
         g.DrawString("E", Me.TextBox6.Font, MyBrush, 472, 238)
         g.DrawString("S", Me.TextBox6.Font, MyBrush, 238, 474)
+        g.Dispose()
+        MyBrush.Dispose()
 
     End Sub
 
@@ -69,6 +73,7 @@ Partial Public Class Form5
         Dim n1, n2, wid, len As Integer
         Dim k As Integer
 
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = MyBitmap
         g.Clear(Color.White)
         g.DrawEllipse(System.Drawing.Pens.Black, 20, 20, 448, 448)
@@ -361,6 +366,8 @@ Partial Public Class Form5
         ' Share of all data rows that fell in the selection, as a percentage.
         Form6.DataGridView1.Rows(n).Cells(3).Value = Math.Round(k / i * 100, 1)
         Form6.DataGridView1.Rows(n).Cells(4).Value = kValue
+        g.Dispose()
+        MyBrush.Dispose()
     End Sub
 
 

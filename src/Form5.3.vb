@@ -84,6 +84,7 @@ Partial Public Class Form5
             ' The net is a 448-px circle at (20, 20) on a 510×510 bitmap. Its centre (244,
             ' 244) and radius 224 are the constants every plotting formula uses.
             graphics1.DrawEllipse(Pens.Black, 20, 20, 448, 448)
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = Bitmap1
 
             For m1 = 0 To Form1.DataGridView1.RowCount - 2
@@ -187,6 +188,8 @@ Partial Public Class Form5
             graphics1.DrawString("W", TextBox6.Font, p, 3, 238)
             graphics1.DrawString("E", TextBox6.Font, p, 472, 238)
             graphics1.DrawString("S", TextBox6.Font, p, 238, 474)
+            graphics1.Dispose()
+            p.Dispose()
         ElseIf RadioButton2.Checked = True Then
 
             Dim Bitmap2 As New Bitmap(510, 510)
@@ -194,6 +197,7 @@ Partial Public Class Form5
             Dim p2 As New SolidBrush(Color.Black)
             graphics2.Clear(Color.White)
             graphics2.DrawEllipse(Pens.Black, 20, 20, 448, 448)
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = Bitmap2
             For m1 = 0 To Form1.DataGridView1.RowCount - 2
                 If Form1.DataGridView1.Rows(m1).Cells("DataGridViewTextBoxColumn1").Value = String.Empty _
@@ -267,6 +271,8 @@ Partial Public Class Form5
             graphics2.DrawString("W", TextBox6.Font, p2, 3, 238)
             graphics2.DrawString("E", TextBox6.Font, p2, 472, 238)
             graphics2.DrawString("S", TextBox6.Font, p2, 238, 474)
+            graphics2.Dispose()
+            p2.Dispose()
         ElseIf RadioButton3.Checked = True Then
 
             'Generate Blank Stereonet
@@ -343,6 +349,7 @@ Partial Public Class Form5
             ' Generate Blank Stereonet
             graphics1.Clear(Color.White)
             graphics1.DrawEllipse(Pens.Black, 20, 20, 448, 448)
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = Bitmap1
 
 
@@ -1122,6 +1129,9 @@ Partial Public Class Form5
                 Next
             End If
 
+            graphics1.Dispose()
+            p1.Dispose()
+            p.Dispose()
         ElseIf RadioButton4.Checked = True Then
             'Toppling Failure Starts
             'Generate Blank Stereonet
@@ -1133,6 +1143,7 @@ Partial Public Class Form5
             Form6.DataGridView1.EndEdit()
             graphics1.Clear(Color.White)
             graphics1.DrawEllipse(Pens.Black, 20, 20, 448, 448)
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = Bitmap1
 
 
@@ -1715,6 +1726,9 @@ Partial Public Class Form5
                 graphics1.DrawString(Form6.DataGridView1.Rows(data_plot).Cells("Column3").Value, TextBox11.Font, p1, dx - 6, dy - 6)
             Next
 
+            graphics1.Dispose()
+            p1.Dispose()
+            p.Dispose()
         ElseIf RadioButton6.Checked = True Then
             'Generate Blank Stereonet
             Dim Bitmap1 As New Bitmap(510, 510)
@@ -1723,6 +1737,7 @@ Partial Public Class Form5
 
             graphics1.Clear(Color.White)
             graphics1.DrawEllipse(Pens.Black, 20, 20, 448, 448)
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = Bitmap1
 
 
@@ -1845,6 +1860,8 @@ Partial Public Class Form5
             graphics1.DrawString("W", TextBox6.Font, p, 3, 238)
             graphics1.DrawString("E", TextBox6.Font, p, 472, 238)
             graphics1.DrawString("S", TextBox6.Font, p, 238, 474)
+            graphics1.Dispose()
+            p.Dispose()
         ElseIf RadioButton7.Checked = True Then
             'Wedge Failure Starts
 
@@ -1870,6 +1887,7 @@ Partial Public Class Form5
             ' Generate Blank Stereonet
             graphics1.Clear(Color.White)
             graphics1.DrawEllipse(Pens.Black, 20, 20, 448, 448)
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = Bitmap1
 
             ' With weighting on, TextBox8 supplies the summed weight used as a divisor below.
@@ -2497,6 +2515,9 @@ Partial Public Class Form5
                 graphics1.DrawString(Form6.DataGridView1.Rows(data_plot).Cells("Column3").Value, TextBox11.Font, p1, dx - 6, dy - 6)
             Next
             'Wedge Failure Ends
+            graphics1.Dispose()
+            p1.Dispose()
+            p.Dispose()
         End If
 
     End Sub

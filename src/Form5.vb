@@ -58,6 +58,7 @@ Partial Public Class Form5
         Dim p2, p4, r As Double
         Dim p3 As Integer
         grafik = Graphics.FromImage(myBitmap)
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = myBitmap
         grafik.Clear(Color.White) 'background will change to white
         grafik.DrawEllipse(Pens.Black, 20, 20, 448, 448)
@@ -237,6 +238,8 @@ Partial Public Class Form5
         grafik.DrawString("W", TextBox6.Font, brush1, 3, 238)
         grafik.DrawString("E", TextBox6.Font, brush1, 472, 238)
         grafik.DrawString("S", TextBox6.Font, brush1, 238, 474)
+        grafik.Dispose()
+        brush1.Dispose()
     End Sub
 
     ''' <summary>
@@ -258,6 +261,7 @@ Partial Public Class Form5
         Dim p2 As Double
         Dim p5 As Double
         grafik = Graphics.FromImage(myBitmap)
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = myBitmap
         grafik.Clear(Color.White) 'background will change to white
 
@@ -345,6 +349,8 @@ Partial Public Class Form5
         grafik.DrawString("W", TextBox6.Font, brush1, 3, 238)
         grafik.DrawString("E", TextBox6.Font, brush1, 472, 238)
         grafik.DrawString("S", TextBox6.Font, brush1, 238, 474)
+        grafik.Dispose()
+        brush1.Dispose()
 
     End Sub
 

@@ -352,6 +352,7 @@ Public Class Form6
         ' The stereonet circle is centred at (244,244) with a radius of 224 pixels. Every
         ' projection below uses these two numbers.
         g.DrawEllipse(Pens.Black, 20, 20, 448, 448)
+        If Form5.PictureBox1.Image IsNot Nothing Then Form5.PictureBox1.Image.Dispose()
         Form5.PictureBox1.Image = bm
 
         ' The guard reads this form's boxes, which everything drawn below reads.
@@ -774,6 +775,9 @@ Public Class Form6
             g.DrawEllipse(Pens.Blue, X1, Y1, 0, 0)
             g.DrawString(DataGridView1.Rows(k).Cells("Column3").Value, TextBox11.Font, redBrush, X1 - 6, Y1 - 6)
         Next
+        g.Dispose()
+        redBrush.Dispose()
+        blackBrush.Dispose()
     End Sub
 
     Private Sub Form6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
