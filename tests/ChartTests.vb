@@ -18,6 +18,15 @@ Public Class ChartTests
         Return String.Join(" ", chart.Series(name).Points.Select(Function(p) p.XValue & "=" & Math.Round(p.YValues(0), 4)))
     End Function
 
+    ''' <summary>With weighting on, a word for the scan line trend is refused before it is read as a number.</summary>
+    Private Shared Sub ScanLineWordRefused(ByVal page As DipAnalyst.Form1, ByVal plot As Button)
+        page.TextBox8.Text = "1"
+        page.CheckBox1.Checked = True
+        page.TextBox5.Text = "north"
+        page.TextBox6.Text = "0"
+        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() plot.PerformClick()))
+    End Sub
+
     <Test> Public Sub Form3PlotsTheIndicesAgainstSlopeAngle()
         Dim page = Calculated()
         page.Button3.PerformClick()
@@ -40,11 +49,7 @@ Public Class ChartTests
         ' The Data Entry Page's boxes are checked before they are read as numbers.
         page.TextBox8.Text = ""
         CollectionAssert.AreEqual({"Refresh Discontinuity Intersection Calculator"}, Messages(Sub() window.Button1.PerformClick()))
-        page.TextBox8.Text = "1"
-        page.CheckBox1.Checked = True
-        page.TextBox5.Text = "north"
-        page.TextBox6.Text = "0"
-        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() window.Button1.PerformClick()))
+        ScanLineWordRefused(page, window.Button1)
     End Sub
 
     <Test> Public Sub Form4PlotsTheIndicesAgainstSlopeAzimuth()
@@ -72,11 +77,7 @@ Public Class ChartTests
         window.TextBox4.Text = "0"
         CollectionAssert.IsEmpty(Messages(Sub() window.Button1.PerformClick()))
         Assert.AreEqual("0=0", Plotted(window.Chart1, "Wedge Failure Index"))
-        page.TextBox8.Text = "1"
-        page.CheckBox1.Checked = True
-        page.TextBox5.Text = "north"
-        page.TextBox6.Text = "0"
-        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() window.Button1.PerformClick()))
+        ScanLineWordRefused(page, window.Button1)
     End Sub
 
     <Test> Public Sub Form9PlotsTheIndicesAgainstFrictionAngle()
@@ -102,11 +103,7 @@ Public Class ChartTests
         window.TextBox4.Text = "0"
         CollectionAssert.IsEmpty(Messages(Sub() window.Button3.PerformClick()))
         Assert.AreEqual("0=0.5", Plotted(window.Chart1, "Wedge Failure Index"))
-        page.TextBox8.Text = "1"
-        page.CheckBox1.Checked = True
-        page.TextBox5.Text = "north"
-        page.TextBox6.Text = "0"
-        CollectionAssert.AreEqual({"Enter numeric values for scan line trend and plunge!"}, Messages(Sub() window.Button3.PerformClick()))
+        ScanLineWordRefused(page, window.Button3)
     End Sub
 
     <Test> Public Sub ExportChartWritesTheDrawnChartAsABitmap()
