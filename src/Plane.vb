@@ -215,7 +215,7 @@ Public Class Plane
                     ElseIf Not (IsNumeric(TextBox1.Text)) Or Not _
                     (IsNumeric(TextBox2.Text)) Or Not (IsNumeric(TextBox5.Text)) Or Not (IsNumeric(TextBox6.Text)) Or Not (IsNumeric(TextBox7.Text)) Or Not _
                     (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox15.Text)) Or Not (IsNumeric(TextBox21.Text)) Or Not _
-                    (IsNumeric(TextBox4.Text)) Or Not (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox23.Text)) Or Not _
+                    (IsNumeric(TextBox4.Text)) Or Not (IsNumeric(TextBox11.Text)) Or Not (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox23.Text)) Or Not _
                     (IsNumeric(TextBox16.Text)) Or Not (IsNumeric(TextBox17.Text)) Or Not (IsNumeric(TextBox18.Text)) Or Not _
                     (IsNumeric(TextBox3.Text)) Or Not (IsNumeric(TextBox22.Text)) Then
                         MsgBox("Non Numeric Value Entered")
@@ -251,7 +251,7 @@ Public Class Plane
                     ElseIf Not (IsNumeric(TextBox1.Text)) Or Not _
                     (IsNumeric(TextBox2.Text)) Or Not (IsNumeric(TextBox5.Text)) Or Not (IsNumeric(TextBox6.Text)) Or Not (IsNumeric(TextBox7.Text)) Or Not _
                     (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox15.Text)) Or Not (IsNumeric(TextBox21.Text)) Or Not _
-                    (IsNumeric(TextBox4.Text)) Or Not (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox23.Text)) Or Not _
+                    (IsNumeric(TextBox4.Text)) Or Not (IsNumeric(TextBox11.Text)) Or Not (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox23.Text)) Or Not _
                     (IsNumeric(TextBox16.Text)) Or Not (IsNumeric(TextBox17.Text)) Or Not (IsNumeric(TextBox18.Text)) Or Not _
                     (IsNumeric(TextBox3.Text)) Or Not (IsNumeric(TextBox22.Text)) Then
                         MsgBox("Non Numeric Value Entered")
@@ -557,7 +557,7 @@ Public Class Plane
                         ElseIf Not (IsNumeric(TextBox14.Text)) Or Not (IsNumeric(TextBox12.Text)) Or Not (IsNumeric(TextBox1.Text)) Or Not _
                             (IsNumeric(TextBox2.Text)) Or Not (IsNumeric(TextBox5.Text)) Or Not (IsNumeric(TextBox6.Text)) Or Not (IsNumeric(TextBox7.Text)) Or Not _
                             (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox15.Text)) Or Not _
-                            (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox23.Text)) Or Not _
+                            (IsNumeric(TextBox11.Text)) Or Not (IsNumeric(TextBox23.Text)) Or Not _
                             (IsNumeric(TextBox16.Text)) Or Not (IsNumeric(TextBox17.Text)) Or Not (IsNumeric(TextBox18.Text)) Or Not _
                             (IsNumeric(TextBox3.Text)) Or Not (IsNumeric(TextBox22.Text)) Then
                             MsgBox("Non Numeric Value Entered")
@@ -594,7 +594,7 @@ Public Class Plane
                         ElseIf Not (IsNumeric(TextBox14.Text)) Or Not (IsNumeric(TextBox12.Text)) Or Not (IsNumeric(TextBox1.Text)) Or Not _
                             (IsNumeric(TextBox2.Text)) Or Not (IsNumeric(TextBox5.Text)) Or Not (IsNumeric(TextBox6.Text)) Or Not (IsNumeric(TextBox7.Text)) Or Not _
                             (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox15.Text)) Or Not _
-                            (IsNumeric(TextBox8.Text)) Or Not (IsNumeric(TextBox23.Text)) Or Not _
+                            (IsNumeric(TextBox11.Text)) Or Not (IsNumeric(TextBox23.Text)) Or Not _
                             (IsNumeric(TextBox16.Text)) Or Not (IsNumeric(TextBox17.Text)) Or Not (IsNumeric(TextBox18.Text)) Or Not _
                             (IsNumeric(TextBox3.Text)) Or Not (IsNumeric(TextBox22.Text)) Then
                             MsgBox("Non Numeric Value Entered")

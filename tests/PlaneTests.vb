@@ -69,6 +69,9 @@ Public Class PlaneTests
         window.TextBox1.Text = "high"
         CollectionAssert.AreEqual({"Non Numeric Value Entered"}, Messages(Sub() window.Button1.PerformClick()))
         window.TextBox1.Text = "50"
+        window.TextBox11.Text = "deep"
+        CollectionAssert.AreEqual({"Non Numeric Value Entered"}, Messages(Sub() window.Button1.PerformClick()))
+        window.TextBox11.Text = "20"
         ' A crack case needs exactly one crack position.
         window.RadioButton3.Checked = True
         window.CheckBox2.Checked = True
