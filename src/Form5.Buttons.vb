@@ -64,7 +64,7 @@ Partial Public Class Form5
 
     End Sub
 
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim MyBitmap As Bitmap = New Bitmap(510, 510)
         Dim MyBrush As SolidBrush = New SolidBrush(Color.Black)
         Dim g As Graphics = Graphics.FromImage(MyBitmap)
