@@ -8,7 +8,6 @@ Public Class Form9
             Chart1.Series.Item("Plane Failure Index").Points.Clear()
             Chart1.Series.Item("Wedge Failure Index").Points.Clear()
             Chart1.Series.Item("Toppling Failure Index").Points.Clear()
-            Dim Lo As Double = 0
 
             ' Commits a cell still being edited so the checks and loops read its value.
             Form1.DataGridView1.EndEdit()
@@ -39,7 +38,7 @@ Public Class Form9
                 Exit Sub
             End If
 
-            ' Same row range as every later loop, so counts and the G total match.
+            ' Same row range as every later loop, so the counts and poleCount match.
             For i = 0 To Form1.DataGridView1.RowCount - 2
                 If Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value = String.Empty Or Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value = String.Empty Then
                     MsgBox("Missing Dip Direction, Dip data!")
@@ -57,290 +56,292 @@ Public Class Form9
 
             Next
 
-            Dim scdd, scdi As Double
-            Dim wtoen As Double
-            Dim G1, G As Double
+            Dim scanTrend, scanPlunge As Double
+            Dim lineWeight As Double
+            Dim weightSum, poleCount As Double
             If Form1.CheckBox1.Checked = True Then
-                scdd = Form1.TextBox5.Text
-                scdi = Form1.TextBox6.Text
-                Dim wtoe As Double
+                scanTrend = Form1.TextBox5.Text
+                scanPlunge = Form1.TextBox6.Text
+                Dim weight As Double
 
-                wtoe = 0
-                G1 = 0
-                G = 0
+                weight = 0
+                weightSum = 0
+                poleCount = 0
                 For j = 0 To Form1.DataGridView1.RowCount - 2
-                    Dim cdd, cdi, cdose As Double
-                    cdd = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value
-                    cdi = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
+                    Dim dipDirection, dip As Double
+                    dipDirection = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value
+                    dip = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
                     ' Dip direction plus or minus 180 gives the pole trend. A value of exactly 180
                     ' becomes 360.
-                    If cdd <= 180 Then
-                        cdd = cdd + 180
-                    ElseIf cdd > 180 Then
-                        cdd = cdd - 180
+                    If dipDirection <= 180 Then
+                        dipDirection = dipDirection + 180
+                    ElseIf dipDirection > 180 Then
+                        dipDirection = dipDirection - 180
                     End If
                     ' The pole plunge is 90 minus the dip.
-                    cdi = 90 - cdi
-                    Dim rcdd, rcdi, rcdip, rcddd As Double
-                    rcdd = cdd * Math.PI / 180
-                    rcdi = cdi * Math.PI / 180
-                    rcdip = scdd * Math.PI / 180
-                    rcddd = scdi * Math.PI / 180
+                    dip = 90 - dip
+                    Dim poleTrendRad, polePlungeRad, scanTrendRad, scanPlungeRad As Double
+                    poleTrendRad = dipDirection * Math.PI / 180
+                    polePlungeRad = dip * Math.PI / 180
+                    scanTrendRad = scanTrend * Math.PI / 180
+                    scanPlungeRad = scanPlunge * Math.PI / 180
                     ' Terzaghi-style weight for one joint: 1 / |cos| of the angle between its pole
-                    ' and the scan line. G1 sums the weights and G counts joints, so G / G1 later
-                    ' rescales the weights to average 1. A pole at right angles to the scan line
-                    ' gives a zero denominator and an infinite weight.
-                    wtoe = 1 / Math.Abs(Math.Cos(rcdd - rcdip) * Math.Cos(rcdi) * Math.Cos(rcddd) + Math.Sin(rcdi) * Math.Sin(rcddd))
-                    G1 = wtoe + G1
-                    G = G + 1
+                    ' and the scan line. weightSum sums the weights and poleCount counts joints,
+                    ' so poleCount / weightSum later rescales the weights to average 1. A pole at
+                    ' right angles to the scan line gives a zero denominator and an infinite
+                    ' weight.
+                    weight = 1 / Math.Abs(Math.Cos(poleTrendRad - scanTrendRad) * Math.Cos(polePlungeRad) * Math.Cos(scanPlungeRad) + Math.Sin(polePlungeRad) * Math.Sin(scanPlungeRad))
+                    weightSum = weight + weightSum
+                    poleCount = poleCount + 1
                 Next
 
             End If
-            Dim asdd, asdi As Double
-            asdd = TextBox1.Text
-            asdi = TextBox2.Text
-            Dim fai, faf As Integer
-            Dim fa As Integer
+            Dim slopeAzimuth, slopeAngle As Double
+            slopeAzimuth = TextBox1.Text
+            slopeAngle = TextBox2.Text
+            Dim frictionFrom, frictionTo As Integer
+            Dim friction As Integer
             ' Assigning to Integer rounds decimal friction angles to whole degrees.
-            fai = TextBox3.Text
-            faf = TextBox4.Text
-            ' Checked after rounding, so fai must not exceed faf.
-            If (fai > faf Or 0 > fai Or fai > 90 Or 0 > faf Or faf > 90) Then
+            frictionFrom = TextBox3.Text
+            frictionTo = TextBox4.Text
+            ' Checked after rounding, so frictionFrom must not exceed frictionTo.
+            If (frictionFrom > frictionTo Or 0 > frictionFrom Or frictionFrom > 90 Or 0 > frictionTo Or frictionTo > 90) Then
                 MsgBox("Invalid Friction Angle Range")
                 Exit Sub
             End If
 
             ' Steps of 10 degrees, so 0 to 35 plots 0, 10, 20, 30.
-            For fa = fai To faf Step 10
+            For friction = frictionFrom To frictionTo Step 10
 
                 'Plotting wedge failure data
-                Dim failore, fadd, rfadd, rfad, bita, bitad, tfad As Double
-                Dim ntotal, nwedge, nplane As Double
-                Dim sys As StreamReader
-                Dim sys1 As StreamReader
-                Dim sy As StreamReader
+                Dim plunge, trend, slopeAngleRad, apparentRad, apparentDip As Double
+                Dim ntotal, nwedge As Double
+                Dim trendReader As StreamReader
+                Dim plungeReader As StreamReader
+                Dim weightReader As StreamReader
                 ntotal = 0
                 nwedge = 0
                 ' Line k of each file describes the same intersection: trend, plunge and weight.
                 ' The loop stops only at the end of intdata.txt. All three files are reopened for
                 ' every friction angle because each pass reads them to the end.
-                sys = New StreamReader("C:\dipanalystdat\intdata.txt")
-                sys1 = New StreamReader("C:\dipanalystdat\intdata1.txt")
-                sy = New StreamReader("C:\dipanalystdat\wi.txt")
+                trendReader = New StreamReader("C:\dipanalystdat\intdata.txt")
+                plungeReader = New StreamReader("C:\dipanalystdat\intdata1.txt")
+                weightReader = New StreamReader("C:\dipanalystdat\wi.txt")
                 Try
                 ntotal = 0
                 nwedge = 0
-                While sys.Peek <> -1
+                While trendReader.Peek <> -1
                     ntotal = ntotal + 1
-                    rfadd = asdi * Math.PI / 180
-                    fadd = CDbl(sys.ReadLine())
-                    failore = CDbl(sys1.ReadLine())
-                    wtoen = CDbl(sy.ReadLine())
-                    rfadd = asdi * Math.PI / 180
-                    rfad = fa * Math.PI / 180
-                    Dim dint, dintd As Double
+                    slopeAngleRad = slopeAngle * Math.PI / 180
+                    trend = CDbl(trendReader.ReadLine())
+                    plunge = CDbl(plungeReader.ReadLine())
+                    lineWeight = CDbl(weightReader.ReadLine())
+                    slopeAngleRad = slopeAngle * Math.PI / 180
+                    Dim difference, differenceRad As Double
 
                     ' Folds the azimuth difference into 0 to 180, e.g. slope 350 and trend 10 give
                     ' 340, which becomes 20.
-                    If (Math.Abs(asdd - fadd) <= 180) Then
-                        dint = Math.Abs(asdd - fadd)
-                    ElseIf (Math.Abs(asdd - fadd) > 180) Then
-                        dint = Math.Abs(Math.Abs(asdd - fadd) - 360)
+                    If (Math.Abs(slopeAzimuth - trend) <= 180) Then
+                        difference = Math.Abs(slopeAzimuth - trend)
+                    ElseIf (Math.Abs(slopeAzimuth - trend) > 180) Then
+                        difference = Math.Abs(Math.Abs(slopeAzimuth - trend) - 360)
                     End If
-                    dintd = dint * Math.PI / 180
+                    differenceRad = difference * Math.PI / 180
                     ' Apparent dip of the slope face along the intersection trend, e.g. slope 60
                     ' and offset 30 give atan(1.732 * 0.866), about 56.3 degrees.
-                    bita = Math.Atan(Math.Tan(rfadd) * Math.Cos(dintd))
-                    tfad = Math.Abs(bita * 180 / Math.PI)
-                    Dim wsum, wcount As Double
-                    wsum = Form1.TextBox7.Text
-                    wcount = Form1.TextBox8.Text
+                    apparentRad = Math.Atan(Math.Tan(slopeAngleRad) * Math.Cos(differenceRad))
+                    apparentDip = Math.Abs(apparentRad * 180 / Math.PI)
+                    Dim intersectionCount, weightTotal As Double
+                    intersectionCount = Form1.TextBox7.Text
+                    weightTotal = Form1.TextBox8.Text
 
                     If Form1.CheckBox1.Checked = False Then
                         ' A wedge counts when its trend is within 90 of the slope azimuth and it
                         ' plunges no steeper than the face but at least as steep as the friction
                         ' angle.
-                        If (dint <= 90 And failore <= tfad And failore >= fa) Then
+                        If (difference <= 90 And plunge <= apparentDip And plunge >= friction) Then
                             nwedge = nwedge + 1
                         End If
-                        If (dint > 90 And failore > tfad And failore < fa) Then
+                        If (difference > 90 And plunge > apparentDip And plunge < friction) Then
                             nwedge = nwedge
                         End If
 
                     ElseIf Form1.CheckBox1.Checked = True Then
-                        If (dint <= 90 And failore <= tfad And failore >= fa) Then
-                            Dim w As Double
+                        If (difference <= 90 And plunge <= apparentDip And plunge >= friction) Then
+                            Dim scaledWeight As Double
                             ' Weighted count scaled by the TextBox7 / TextBox8 ratio. TextBox8 of
                             ' zero with weighting on is stopped at the start of this handler.
-                            w = ((wsum / wcount) * wtoen)
-                            nwedge = nwedge + w
+                            scaledWeight = ((intersectionCount / weightTotal) * lineWeight)
+                            nwedge = nwedge + scaledWeight
                         End If
-                        If (dint > 90 And failore > tfad And failore < fa) Then
+                        If (difference > 90 And plunge > apparentDip And plunge < friction) Then
                             nwedge = nwedge
                         End If
 
                     End If
                 End While
 
-                Dim wip As Double
+                Dim wedgeIndex As Double
                 ' ntotal and the index are zero when intdata.txt is empty.
-                wip = nwedge / Math.Max(ntotal, 1)
+                wedgeIndex = nwedge / Math.Max(ntotal, 1)
 
-                ' fa rarely lands on faf, e.g. fai 5 and faf 30 plot 5, 15, 25 and the bar stops
-                ' at 83. A range ending at 0 shows 100.
-                ProgressBar1.Value = If(faf = 0, 100, fa / faf * 100)
-                Chart1.Series("Wedge Failure Index").Points.AddXY(CDbl(fa), CDbl(wip))
+                ' friction rarely lands on frictionTo, e.g. frictionFrom 5 and frictionTo 30 plot
+                ' 5, 15, 25 and the bar stops at 83. A range ending at 0 shows 100.
+                ProgressBar1.Value = If(frictionTo = 0, 100, friction / frictionTo * 100)
+                Chart1.Series("Wedge Failure Index").Points.AddXY(CDbl(friction), wedgeIndex)
 
                 Finally
-                sys.Close()
-                sys1.Close()
-                sy.Close()
+                trendReader.Close()
+                plungeReader.Close()
+                weightReader.Close()
                 End Try
-            Next fa
+            Next friction
 
             'Plotting planar failure data
-            For fa = fai To faf Step 10
-                Dim n, nptotal, nplane As Double
+            For friction = frictionFrom To frictionTo Step 10
+                Dim nptotal, nplane As Double
                 nptotal = 0
                 nplane = 0
                 For j = 0 To Form1.DataGridView1.RowCount - 2
-                    Dim cdd, cdi, cdose As Double
-                    Dim pfailore, dint, tfa As Double
+                    Dim dipDirection, dip As Double
+                    Dim apparentDip, difference, apparentRad As Double
                     nptotal = nptotal + 1
-                    cdd = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value
-                    cdi = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
-                    If (Math.Abs(asdd - cdd) <= 180) Then
-                        dint = Math.Abs(asdd - cdd)
-                    ElseIf (Math.Abs(asdd - cdd) > 180) Then
-                        dint = Math.Abs(Math.Abs(asdd - cdd) - 360)
+                    dipDirection = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value
+                    dip = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
+                    If (Math.Abs(slopeAzimuth - dipDirection) <= 180) Then
+                        difference = Math.Abs(slopeAzimuth - dipDirection)
+                    ElseIf (Math.Abs(slopeAzimuth - dipDirection) > 180) Then
+                        difference = Math.Abs(Math.Abs(slopeAzimuth - dipDirection) - 360)
                     End If
-                    Dim rdint, rasdi, rfa, rtfa As Double
-                    rdint = dint * Math.PI / 180
-                    rasdi = asdi * Math.PI / 180
+                    Dim differenceRad, slopeAngleRad As Double
+                    differenceRad = difference * Math.PI / 180
+                    slopeAngleRad = slopeAngle * Math.PI / 180
                     ' Apparent slope dip in the joint's dip direction. Planes must lie within 20
                     ' degrees of the slope azimuth.
-                    tfa = Math.Atan(Math.Tan(rasdi) * Math.Cos(rdint))
-                    pfailore = tfa * 180 / Math.PI
+                    apparentRad = Math.Atan(Math.Tan(slopeAngleRad) * Math.Cos(differenceRad))
+                    apparentDip = apparentRad * 180 / Math.PI
 
                     If Form1.CheckBox1.Checked = False Then
-                        If (dint <= 20 And cdi <= pfailore And cdi >= fa) Then
+                        If (difference <= 20 And dip <= apparentDip And dip >= friction) Then
                             nplane = nplane + 1
                         Else
                             nplane = nplane
                         End If
                     ElseIf Form1.CheckBox1.Checked = True Then
-                        If cdd <= 180 Then
-                            cdd = cdd + 180
-                        ElseIf cdd > 180 Then
-                            cdd = cdd - 180
+                        If dipDirection <= 180 Then
+                            dipDirection = dipDirection + 180
+                        ElseIf dipDirection > 180 Then
+                            dipDirection = dipDirection - 180
                         End If
-                        cdi = 90 - cdi
-                        Dim rcdd, rcdi, rcdip, rcddd As Double
-                        rcdd = cdd * Math.PI / 180
-                        rcdi = cdi * Math.PI / 180
-                        rcdip = scdd * Math.PI / 180
-                        rcddd = scdi * Math.PI / 180
-                        Dim wtoe As Double
-                        wtoe = 1 / Math.Abs(Math.Cos(rcdd - rcdip) * Math.Cos(rcdi) * Math.Cos(rcddd) + Math.Sin(rcdi) * Math.Sin(rcddd))
-                        Dim wip As Double
-                        ' Normalises by mean weight, e.g. weights 1, 2, 3 give G / G1 = 0.5,
-                        ' scaling them to 0.5, 1, 1.5.
-                        wip = ((G / G1) * (wtoe))
-                        ' cdi was turned into the pole plunge above. The test needs the joint dip,
+                        dip = 90 - dip
+                        Dim poleTrendRad, polePlungeRad, scanTrendRad, scanPlungeRad As Double
+                        poleTrendRad = dipDirection * Math.PI / 180
+                        polePlungeRad = dip * Math.PI / 180
+                        scanTrendRad = scanTrend * Math.PI / 180
+                        scanPlungeRad = scanPlunge * Math.PI / 180
+                        Dim weight As Double
+                        weight = 1 / Math.Abs(Math.Cos(poleTrendRad - scanTrendRad) * Math.Cos(polePlungeRad) * Math.Cos(scanPlungeRad) + Math.Sin(polePlungeRad) * Math.Sin(scanPlungeRad))
+                        Dim scaledWeight As Double
+                        ' Normalises by mean weight, e.g. weights 1, 2, 3 give poleCount /
+                        ' weightSum = 0.5, scaling them to 0.5, 1, 1.5.
+                        scaledWeight = ((poleCount / weightSum) * (weight))
+                        ' dip was turned into the pole plunge above. The test needs the joint dip,
                         ' so it is read again.
-                        cdi = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
+                        dip = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
 
-                        If (dint <= 20 And cdi <= pfailore And cdi >= fa) Then
-                            nplane = nplane + wip
+                        If (difference <= 20 And dip <= apparentDip And dip >= friction) Then
+                            nplane = nplane + scaledWeight
                         Else
                             nplane = nplane
                         End If
                     End If
                 Next j
-                Dim pip As Double
-                pip = nplane / nptotal
+                Dim planeIndex As Double
+                planeIndex = nplane / nptotal
 
-                Chart1.Series("Plane Failure Index").Points.AddXY(CDbl(fa), CDbl(pip))
-            Next fa
+                Chart1.Series("Plane Failure Index").Points.AddXY(CDbl(friction), planeIndex)
+            Next friction
 
             ' Plotting toppling failure data
 
 
-            For fa = fai To faf Step 10
-                Dim n, nptotal, ntotal, nwedge, nplane As Double
-                Dim crest, cdd, cdi, cdose As Double
-                Dim topfailore, diff As Double
-                Dim trueangle, toplimit, dd, w, asw, res, tfa As Double
-                nplane = 0
+            For friction = frictionFrom To frictionTo Step 10
+                Dim ntotal, toppleSum As Double
+                Dim dipDirection, dip As Double
+                Dim baseLimit As Double
+                Dim limitRad, toplimit, oppositeAzimuth, difference, differenceRad, baseLimitRad As Double
+                toppleSum = 0
                 ntotal = 0
                 For j = 0 To Form1.DataGridView1.RowCount - 2
                     ntotal = ntotal + 1
-                    cdd = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value
-                    cdi = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
-                    ' Toppling limit before direction correction, e.g. fa 30 and slope 60 give 60.
-                    diff = (90 + fa) - asdi
-                    ' dd is the direction opposite the slope azimuth, kept in 0 to 360.
-                    If asdd + 180 <= 360 Then
-                        dd = asdd + 180
-                    ElseIf asdd + 180 > 360 Then
-                        dd = Math.Abs(360 - (asdd + 180))
+                    dipDirection = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value
+                    dip = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
+                    ' Toppling limit before direction correction, e.g. friction 30 and slope 60
+                    ' give 60.
+                    baseLimit = (90 + friction) - slopeAngle
+                    ' oppositeAzimuth is the direction opposite the slope azimuth, kept in 0 to
+                    ' 360.
+                    If slopeAzimuth + 180 <= 360 Then
+                        oppositeAzimuth = slopeAzimuth + 180
+                    ElseIf slopeAzimuth + 180 > 360 Then
+                        oppositeAzimuth = Math.Abs(360 - (slopeAzimuth + 180))
                     End If
-                    If (Math.Abs(cdd - dd) <= 180) Then
-                        w = Math.Abs(cdd - dd)
-                    ElseIf (Math.Abs(cdd - dd) > 180) Then
-                        w = Math.Abs(Math.Abs(cdd - dd) - 360)
+                    If (Math.Abs(dipDirection - oppositeAzimuth) <= 180) Then
+                        difference = Math.Abs(dipDirection - oppositeAzimuth)
+                    ElseIf (Math.Abs(dipDirection - oppositeAzimuth) > 180) Then
+                        difference = Math.Abs(Math.Abs(dipDirection - oppositeAzimuth) - 360)
                     End If
-                    asw = w * Math.PI / 180
-                    tfa = diff * Math.PI / 180
-                    ' Reduces the limit by the cosine of the joint's offset from dd.
-                    trueangle = Math.Atan(Math.Tan(tfa) * Math.Cos(Math.Abs(asw)))
-                    toplimit = Math.Abs(trueangle * 180 / Math.PI)
+                    differenceRad = difference * Math.PI / 180
+                    baseLimitRad = baseLimit * Math.PI / 180
+                    ' Reduces the limit by the cosine of the joint's offset from oppositeAzimuth.
+                    limitRad = Math.Atan(Math.Tan(baseLimitRad) * Math.Cos(Math.Abs(differenceRad)))
+                    toplimit = Math.Abs(limitRad * 180 / Math.PI)
                     ' A limit above 90 (a face flatter than the friction angle) is kept, so nothing topples.
-                    If diff > 90 Then toplimit = diff
+                    If baseLimit > 90 Then toplimit = baseLimit
 
                     If Form1.CheckBox1.Checked = False Then
                         ' The raw difference is not wrapped. Joints within 30 degrees of opposite
                         ' the slope pass, e.g. slope 350 and joint 160 give 190.
-                        If Math.Abs(asdd - cdd) <= 210 And Math.Abs(asdd - cdd) >= 150 And cdi >= toplimit Then
-                            nplane = nplane + 1
+                        If Math.Abs(slopeAzimuth - dipDirection) <= 210 And Math.Abs(slopeAzimuth - dipDirection) >= 150 And dip >= toplimit Then
+                            toppleSum = toppleSum + 1
                         Else
-                            nplane = nplane
+                            toppleSum = toppleSum
                         End If
                     ElseIf Form1.CheckBox1.Checked = True Then
-                        If cdd <= 180 Then
-                            cdd = cdd + 180
-                        ElseIf cdd > 180 Then
-                            cdd = cdd - 180
+                        If dipDirection <= 180 Then
+                            dipDirection = dipDirection + 180
+                        ElseIf dipDirection > 180 Then
+                            dipDirection = dipDirection - 180
                         End If
-                        cdi = 90 - cdi
-                        Dim rcdd, rcdi, rcdip, rcddd As Double
-                        rcdd = cdd * Math.PI / 180
-                        rcdi = cdi * Math.PI / 180
-                        rcdip = scdd * Math.PI / 180
-                        rcddd = scdi * Math.PI / 180
-                        Dim wtoe As Double
-                        wtoe = 1 / Math.Abs(Math.Cos(rcdd - rcdip) * Math.Cos(rcdi) * Math.Cos(rcddd) + Math.Sin(rcdi) * Math.Sin(rcddd))
-                        Dim wip As Double
-                        wip = ((G / G1) * (wtoe))
+                        dip = 90 - dip
+                        Dim poleTrendRad, polePlungeRad, scanTrendRad, scanPlungeRad As Double
+                        poleTrendRad = dipDirection * Math.PI / 180
+                        polePlungeRad = dip * Math.PI / 180
+                        scanTrendRad = scanTrend * Math.PI / 180
+                        scanPlungeRad = scanPlunge * Math.PI / 180
+                        Dim weight As Double
+                        weight = 1 / Math.Abs(Math.Cos(poleTrendRad - scanTrendRad) * Math.Cos(polePlungeRad) * Math.Cos(scanPlungeRad) + Math.Sin(polePlungeRad) * Math.Sin(scanPlungeRad))
+                        Dim scaledWeight As Double
+                        scaledWeight = ((poleCount / weightSum) * (weight))
                         ' Restores the grid values overwritten by the pole conversion.
-                        cdd = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value
-                        cdi = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
-                        If Math.Abs(asdd - cdd) <= 210 And Math.Abs(asdd - cdd) >= 150 And cdi >= toplimit Then
-                            nplane = nplane + wip
+                        dipDirection = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value
+                        dip = Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value
+                        If Math.Abs(slopeAzimuth - dipDirection) <= 210 And Math.Abs(slopeAzimuth - dipDirection) >= 150 And dip >= toplimit Then
+                            toppleSum = toppleSum + scaledWeight
                         Else
-                            nplane = nplane
+                            toppleSum = toppleSum
                         End If
                     End If
 
                 Next j
 
-                Dim pip As Double
+                Dim toppleIndex As Double
                 ' Divides by every joint row, not only those facing into the slope.
-                pip = nplane / ntotal
+                toppleIndex = toppleSum / ntotal
 
 
-                Chart1.Series("Toppling Failure Index").Points.AddXY(CDbl(fa), CDbl(pip))
-            Next fa
+                Chart1.Series("Toppling Failure Index").Points.AddXY(CDbl(friction), toppleIndex)
+            Next friction
 
         End If
     End Sub
