@@ -15,8 +15,8 @@ Public Class Form6
         Dim MeandipDirectionbed As Double
         Dim meandipdirection As Double
         Dim meandip As Double
-        Dim MeandipDirectionbedRad As Double
-        Dim meandipRad As Double
+        Dim meandipDirection1 As Double
+        Dim meandip1 As Double
         Dim pq1 As Double
         Dim pq2 As Double
         Dim leftangle As Double
@@ -27,7 +27,7 @@ Public Class Form6
         Dim rightdip1 As Double
         Dim U As String
         Dim V As String
-        Dim meandip2 As Double
+        Dim setNo As Double
         Dim PA As Double
         Dim angleRake As Double
         Dim sink As Integer
@@ -35,30 +35,29 @@ Public Class Form6
         Dim i As Integer
         Dim k As Double
         Dim m As Integer
-        Dim aszimuth As Double
-        Dim wcritFri As Double
+        Dim slopeAzimuth As Double
+        Dim slopeAngle As Double
         Dim wselectedDipdirec As String
         Dim wjointsetno As String
         Dim wselectedDip As String
         Dim wpercent As String
         Dim lcount As Double
-        Dim meandipRad2 As Double
+        Dim setNo1 As Double
         Dim pq3 As Double
-        Dim wselecteddip1 As String
+        Dim fisherK As String
         Dim X8 As Integer
         Dim pq4 As Double
         Dim pq5 As Double
-        Dim direcbed As Double
+        Dim setNo2 As Double
         Dim wselecteddipRad As Double
         Dim angleofintside As Double
         Dim angleBed As Double
         Dim angleBed1 As Double
         Dim angleRakeRa As Double
-        Dim WfoldAngle As Double
+        Dim frictionAngle As Double
         Dim x3 As Double
         Dim x4 As Double
         Dim x5 As Double
-        Dim x6 As Double
         Dim wjointdirect1 As Double
         Dim wjointdirect2 As Double
         Dim wjointdip As Double
@@ -112,11 +111,10 @@ Public Class Form6
                 V = Form1.DataGridView1.Rows(sink).Cells("DataGridViewTextBoxColumn2").Value.ToString
             Next
             ' By the form's labels, TextBox1 is the slope azimuth, TextBox2 the slope angle and
-            ' TextBox3 the friction angle. So wcritFri holds the slope angle and WfoldAngle holds
-            ' the friction angle.
-            aszimuth = TextBox1.Text
-            wcritFri = TextBox2.Text
-            WfoldAngle = TextBox3.Text
+            ' TextBox3 the friction angle.
+            slopeAzimuth = TextBox1.Text
+            slopeAngle = TextBox2.Text
+            frictionAngle = TextBox3.Text
 
             ' After the loop, sink is one past the last index visited. For example, with Form1's
             ' RowCount at 11, the loop runs 0..9 and 10 is written.
@@ -127,9 +125,9 @@ Public Class Form6
                 wselectedDipdirec = DataGridView1.Rows(i).Cells("Column1").Value.ToString
                 wselectedDip = DataGridView1.Rows(i).Cells("Column2").Value.ToString
                 wjointsetno = DataGridView1.Rows(i).Cells("Column3").Value.ToString
-                wselecteddip1 = DataGridView1.Rows(i).Cells("Column4").Value.ToString
+                fisherK = DataGridView1.Rows(i).Cells("Column4").Value.ToString
                 wpercent = DataGridView1.Rows(i).Cells("Column5").Value.ToString
-                ww.WriteLine("Joint Set No. = " & wjointsetno & ",Mean Dip Direction = " & wselectedDipdirec & ",Mean Dip = " & wselectedDip & ",% = " & wpercent & ",Fisher's K = " & wselecteddip1)
+                ww.WriteLine("Joint Set No. = " & wjointsetno & ",Mean Dip Direction = " & wselectedDipdirec & ",Mean Dip = " & wselectedDip & ",% = " & wpercent & ",Fisher's K = " & fisherK)
             Next
 
 
@@ -139,17 +137,17 @@ Public Class Form6
             For j = 0 To DataGridView1.RowCount - 1
                 MeandipDirectionbed = DataGridView1.Rows(j).Cells("Column1").Value
                 meandip = DataGridView1.Rows(j).Cells("Column2").Value
-                meandip2 = DataGridView1.Rows(j).Cells("Column3").Value
+                setNo = DataGridView1.Rows(j).Cells("Column3").Value
 
                 ' Azimuth differences are folded into 0..180. For example, 350 and 10 give 340,
                 ' which folds to 20.
-                If (Math.Abs(aszimuth - MeandipDirectionbed) <= 180) Then
-                    angleofdipdirection = Math.Abs(aszimuth - MeandipDirectionbed)
-                ElseIf (Math.Abs(aszimuth - MeandipDirectionbed) > 180) Then
-                    angleofdipdirection = Math.Abs(Math.Abs(aszimuth - MeandipDirectionbed) - 360)
+                If (Math.Abs(slopeAzimuth - MeandipDirectionbed) <= 180) Then
+                    angleofdipdirection = Math.Abs(slopeAzimuth - MeandipDirectionbed)
+                ElseIf (Math.Abs(slopeAzimuth - MeandipDirectionbed) > 180) Then
+                    angleofdipdirection = Math.Abs(Math.Abs(slopeAzimuth - MeandipDirectionbed) - 360)
                 End If
                 angleRake = angleofdipdirection * Math.PI / 180
-                angleofintside = wcritFri * Math.PI / 180
+                angleofintside = slopeAngle * Math.PI / 180
                 ' This is the apparent dip of the slope face in the set's dip direction:
                 ' atan(tan(slope angle)·cos(difference)). For example, a 60° slope with a 20°
                 ' difference gives atan(1.732·0.940) ≈ 58.4°.
@@ -158,8 +156,8 @@ Public Class Form6
                 ' Plane failure needs three things: the set dips within 20° of the slope azimuth,
                 ' it dips no steeper than the slope's apparent dip, and it dips no flatter than
                 ' the friction angle.
-                If angleofdipdirection <= 20 And meandip <= angleBed1 And meandip >= WfoldAngle Then
-                    ww.WriteLine(meandip2)
+                If angleofdipdirection <= 20 And meandip <= angleBed1 And meandip >= frictionAngle Then
+                    ww.WriteLine(setNo)
                     planecount = planecount + 1
                 End If
             Next
@@ -173,16 +171,16 @@ Public Class Form6
             For j = 0 To DataGridView1.RowCount - 1
                 MeandipDirectionbed = DataGridView1.Rows(j).Cells("Column1").Value
                 meandip = DataGridView1.Rows(j).Cells("Column2").Value
-                meandip2 = DataGridView1.Rows(j).Cells("Column3").Value
+                setNo = DataGridView1.Rows(j).Cells("Column3").Value
                 ' This is the dip that the toppling test uses as its reference: 90 + friction
                 ' angle - slope angle. For example, a 60° slope with 30° friction gives 60°.
-                leftangle = 90 + WfoldAngle - wcritFri
+                leftangle = 90 + frictionAngle - slopeAngle
                 ' The opposite azimuth is wrapped into 0..360. For example, azimuth 250 gives 430,
                 ' which becomes 70.
-                If (aszimuth + 180) <= 360 Then
-                    rightdipdirection = aszimuth + 180
-                ElseIf (aszimuth + 180) > 360 Then
-                    rightdipdirection = Math.Abs(360 - (aszimuth + 180))
+                If (slopeAzimuth + 180) <= 360 Then
+                    rightdipdirection = slopeAzimuth + 180
+                ElseIf (slopeAzimuth + 180) > 360 Then
+                    rightdipdirection = Math.Abs(360 - (slopeAzimuth + 180))
                 End If
                 If Math.Abs(MeandipDirectionbed - rightdipdirection) <= 180 Then
                     PA = Math.Abs(MeandipDirectionbed - rightdipdirection)
@@ -198,8 +196,8 @@ Public Class Form6
                 ' This range uses the raw difference between the azimuths, not the folded one. A
                 ' set is accepted when it dips roughly opposite the slope, within ±30°, and at
                 ' least as steeply as the reference dip.
-                If Math.Abs(aszimuth - MeandipDirectionbed) <= 210 And Math.Abs(aszimuth - MeandipDirectionbed) >= 150 And meandip >= rightdip1 Then
-                    ww.WriteLine(meandip2)
+                If Math.Abs(slopeAzimuth - MeandipDirectionbed) <= 210 And Math.Abs(slopeAzimuth - MeandipDirectionbed) >= 150 And meandip >= rightdip1 Then
+                    ww.WriteLine(setNo)
                     topplecount = topplecount + 1
                 End If
             Next
@@ -212,25 +210,24 @@ Public Class Form6
             ' row early because the last row has no later partner. With fewer than two rows the
             ' body never runs.
             For k = 0 To (DataGridView1.RowCount - 2)
-                MeandipDirectionbedRad = DataGridView1.Rows(k).Cells("Column1").Value
-                meandipRad = DataGridView1.Rows(k).Cells("Column2").Value
-                meandipRad2 = DataGridView1.Rows(k).Cells("Column3").Value
+                meandipDirection1 = DataGridView1.Rows(k).Cells("Column1").Value
+                meandip1 = DataGridView1.Rows(k).Cells("Column2").Value
+                setNo1 = DataGridView1.Rows(k).Cells("Column3").Value
                 For m = (k + 1) To DataGridView1.RowCount - 1
                     meandipdirection = DataGridView1.Rows(m).Cells("Column1").Value
                     meandip = DataGridView1.Rows(m).Cells("Column2").Value
-                    direcbed = DataGridView1.Rows(m).Cells("Column3").Value
-                    pq1 = MeandipDirectionbedRad * Math.PI / 180
-                    pq2 = meandipRad * Math.PI / 180
+                    setNo2 = DataGridView1.Rows(m).Cells("Column3").Value
+                    pq1 = meandipDirection1 * Math.PI / 180
+                    pq2 = meandip1 * Math.PI / 180
                     pq3 = meandipdirection * Math.PI / 180
                     pq4 = meandip * Math.PI / 180
-                    pq5 = wcritFri * Math.PI / 180
-                    wselecteddipRad = WfoldAngle * Math.PI / 180
+                    pq5 = slopeAngle * Math.PI / 180
+                    wselecteddipRad = frictionAngle * Math.PI / 180
                     ' x5, x3 and x4 are the cross product of the two sets' upward unit normals,
                     ' with the sign of the x3 component flipped. That vector lies along the line
                     ' where the two planes intersect, which is the possible sliding line of a
                     ' wedge.
                     x5 = (Math.Cos(pq1) * Math.Sin(pq2) * Math.Cos(pq4)) * -1 + Math.Cos(pq2) * Math.Cos(pq3) * Math.Sin(pq4)
-                    x6 = (Math.Cos(pq1) * Math.Sin(pq2) * Math.Cos(pq4)) * -1 + Math.Cos(pq2) * Math.Cos(pq3) * Math.Sin(pq4)
                     x3 = (Math.Sin(pq1) * Math.Sin(pq2) * Math.Cos(pq4)) * -1 + Math.Cos(pq2) * Math.Sin(pq3) * Math.Sin(pq4)
                     x4 = (Math.Sin(pq1) * Math.Sin(pq2) * Math.Cos(pq3) * Math.Sin(pq4)) * -1 + Math.Cos(pq1) * Math.Sin(pq2) * Math.Sin(pq3) * Math.Sin(pq4)
                     ' Math.Atan only returns values between -90 and 90, so the sign cases below
@@ -260,25 +257,25 @@ Public Class Form6
                     ElseIf x5 > 0 And x3 < 0 And x4 < 0 Then
                         wjointdirect2 = -1 * wjointdirect1
                     End If
-                    If (Math.Abs(MeandipDirectionbedRad - meandipdirection) <= 180) Then
-                        difangle = Math.Abs(MeandipDirectionbedRad - meandipdirection)
-                    ElseIf (Math.Abs(MeandipDirectionbedRad - meandipdirection) > 180) Then
-                        difangle = Math.Abs(Math.Abs(MeandipDirectionbedRad - meandipdirection) - 360)
+                    If (Math.Abs(meandipDirection1 - meandipdirection) <= 180) Then
+                        difangle = Math.Abs(meandipDirection1 - meandipdirection)
+                    ElseIf (Math.Abs(meandipDirection1 - meandipdirection) > 180) Then
+                        difangle = Math.Abs(Math.Abs(meandipDirection1 - meandipdirection) - 360)
                     End If
-                    If (Math.Abs(MeandipDirectionbedRad - wjointdirect2) <= 180) Then
-                        angleMeanDirectjoint1I = Math.Abs(MeandipDirectionbedRad - wjointdirect2)
-                    ElseIf (Math.Abs(MeandipDirectionbedRad - wjointdirect2) > 180) Then
-                        angleMeanDirectjoint1I = Math.Abs(Math.Abs(MeandipDirectionbedRad - wjointdirect2) - 360)
+                    If (Math.Abs(meandipDirection1 - wjointdirect2) <= 180) Then
+                        angleMeanDirectjoint1I = Math.Abs(meandipDirection1 - wjointdirect2)
+                    ElseIf (Math.Abs(meandipDirection1 - wjointdirect2) > 180) Then
+                        angleMeanDirectjoint1I = Math.Abs(Math.Abs(meandipDirection1 - wjointdirect2) - 360)
                     End If
                     If (Math.Abs(meandipdirection - wjointdirect2) <= 180) Then
                         angleMeanDirectjoint2I = Math.Abs(meandipdirection - wjointdirect2)
                     ElseIf (Math.Abs(meandipdirection - wjointdirect2) > 180) Then
                         angleMeanDirectjoint2I = Math.Abs(Math.Abs(meandipdirection - wjointdirect2) - 360)
                     End If
-                    If (Math.Abs(aszimuth - wjointdirect2) <= 180) Then
-                        angleofdipdirection = Math.Abs(aszimuth - wjointdirect2)
-                    ElseIf (Math.Abs(aszimuth - wjointdirect2) > 180) Then
-                        angleofdipdirection = Math.Abs(Math.Abs(aszimuth - wjointdirect2) - 360)
+                    If (Math.Abs(slopeAzimuth - wjointdirect2) <= 180) Then
+                        angleofdipdirection = Math.Abs(slopeAzimuth - wjointdirect2)
+                    ElseIf (Math.Abs(slopeAzimuth - wjointdirect2) > 180) Then
+                        angleofdipdirection = Math.Abs(Math.Abs(slopeAzimuth - wjointdirect2) - 360)
                     End If
                     'remember this
                     X8 = X8 + 1
@@ -288,9 +285,9 @@ Public Class Form6
                     ' A pair is listed as a wedge when its intersection line trends within 90° of
                     ' the slope azimuth. Its plunge must also be no steeper than the slope's
                     ' apparent dip in that trend and no flatter than the friction angle.
-                    If angleofdipdirection <= 90 And wjointdip <= angleBed1 And wjointdip >= WfoldAngle Then
+                    If angleofdipdirection <= 90 And wjointdip <= angleBed1 And wjointdip >= frictionAngle Then
                         X71 = X71 + 1
-                        ww.WriteLine(meandipRad2 & "/" & direcbed)
+                        ww.WriteLine(setNo1 & "/" & setNo2)
                     End If
 
                 Next
