@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.IO.Stream
 ''' <summary>
 ''' Plane-failure form. Button1 computes one FS, Button2 repeats the calculation for each grid
 ''' discontinuity, writes the results to c:\dipanalystdat\fs.txt and charts them, and Button9 copies
@@ -14,7 +13,7 @@ Public Class Plane
     ''' rejected input leaves the previous result in TextBox13.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim RockGamma, WaterGamma, friction, cohesion, dip, waterPerc, dipdir, t, dZ, dW, A, b, Z, X, R, Psi, W, U, V, cracDept, Fs, dAngle, dAz, dY, dAngleW, dYw, AngleW, Beta, PsiAz, dZw As Double
+        Dim RockGamma, WaterGamma, friction, cohesion, dip, waterPerc, slopeDip, t, dZ, dW, A, b, Z, X, R, Psi, W, U, V, cracDept, dAngle, dAz, dY, dAngleW, dYw, AngleW, Beta, PsiAz, dZw As Double
         If RadioButton3.Checked = False And RadioButton4.Checked = False And RadioButton5.Checked = False And _
                 RadioButton7.Checked = False And RadioButton8.Checked = False Then
             MsgBox("Please Select Ground Water Condition and Tension Crack Position")
@@ -35,7 +34,7 @@ Public Class Plane
             Exit Sub
         Else
             Z = TextBox1.Text 'slope height
-            dipdir = TextBox2.Text 'slope dip angle
+            slopeDip = TextBox2.Text 'slope dip angle
             dip = TextBox4.Text 'joint dip angle=beta
             cohesion = TextBox5.Text 'COHESION BETWEEN SURFACES
             friction = TextBox6.Text 'FRICTION BETWEEN SURFACES
@@ -46,7 +45,7 @@ Public Class Plane
 
             ' 0.017453292519943295 is pi/180; all trigonometry below works in radians.
             dAngle = dip * 0.017453292519943295 'deg2rad(dip)
-            dY = dipdir * 0.017453292519943295 'deg2rad(dipdir)
+            dY = slopeDip * 0.017453292519943295 'deg2rad(slopeDip)
             dAngleW = friction * 0.017453292519943295 'deg2rad(friction)
 
             ' A = csc(dip), b = cot(dip), X = cot(face angle). An angle of 0 makes these infinite.
@@ -350,7 +349,7 @@ Public Class Plane
         ' an error ends the Sub. The folder c:\dipanalystdat must already exist, because
         ' StreamWriter does not create folders.
         Using fOS As New IO.StreamWriter("c:\dipanalystdat\fs.txt")
-        Dim RockGamma, WaterGamma, friction, cohesion, dip, waterPerc, dipdir, t, dZ, dW, A, b, Z, X, R, Psi, W, U, V, cracDept, dAngle, dAz, dY, dAngleW, zw, c, dYw, AngleW, PsiAz, dZw, Ac As Double
+        Dim RockGamma, WaterGamma, friction, cohesion, dip, waterPerc, slopeDip, t, dZ, dW, A, b, Z, X, R, Psi, W, U, V, cracDept, dAngle, dAz, dY, dAngleW, zw, c, dYw, AngleW, PsiAz, dZw, Ac As Double
         Dim counter, tcounter As Integer
         counter = 0
         If RadioButton3.Checked = False And RadioButton4.Checked = False And RadioButton5.Checked = False And _
@@ -388,7 +387,7 @@ Public Class Plane
                 ' The slope and strength inputs are reread for every row; only PsiAz and dip
                 ' change from row to row.
                 Z = TextBox1.Text 'slope height
-                dipdir = TextBox2.Text 'slope dip angle
+                slopeDip = TextBox2.Text 'slope dip angle
                 cohesion = TextBox5.Text 'COHESION BETWEEN SURFACES
                 friction = TextBox6.Text 'FRICTION BETWEEN SURFACES
                 RockGamma = TextBox7.Text 'DENSITY OF SLOPE ROCK
@@ -396,7 +395,7 @@ Public Class Plane
                 waterPerc = TextBox12.Text '%age of water in tension crack
                 cracDept = TextBox14.Text 'tension crack depth
                 dAngle = dip * 0.017453292519943295 'deg2rad(dip)
-                dY = dipdir * 0.017453292519943295 'deg2rad(dipdir)
+                dY = slopeDip * 0.017453292519943295 'deg2rad(slopeDip)
                 dAngleW = friction * 0.017453292519943295 'deg2rad(friction)
                 A = (1 / Math.Sin(dAngle)) 'csc(dAngle)
                 R = (1 / Math.Sin(dY)) 'csc(dY)
