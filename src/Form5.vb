@@ -44,14 +44,14 @@ Partial Public Class Form5
         Dim myBitmap As New Bitmap(510, 510) 'creates new bitmap
         Dim brush1 As SolidBrush = New SolidBrush(Color.Black)
         Dim grafik As Graphics
-        Dim siyoz As Double
+        Dim symbol As Double
         Dim i As Double
         Dim hesap, hesap2 As Double
         Dim doc As Double
         Dim gun As Short
-        Dim p1, dis, nSum, dSum, teta, hand, FF As Double
+        Dim dip, dis, nSum, dSum, teta, hand, FF As Double
         Dim new_x_asix, new_y_asix As Integer
-        Dim dip As Double
+        Dim dipDirection As Double
         Dim new_y_asix1 As Short
         Dim baslik As Short
         Dim new_x_asix4 As Integer
@@ -93,52 +93,52 @@ Partial Public Class Form5
         ' Stops at RowCount - 2, so the last grid row is never read. With 11 rows, i runs 0 to 9
         ' and ends at 10.
         For i = 0 To Form1.DataGridView1.RowCount - 2
-            dip = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value
-            p1 = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value
-            siyoz = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn3").Value
-            p4 = p1 / 2
+            dipDirection = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value
+            dip = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value
+            symbol = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn3").Value
+            p4 = dip / 2
             ' Turns the dip direction into the opposite pole direction; only sin and cos use it,
             ' so the sign does not matter. For example, 30 becomes -150 (same as 210) and 200
             ' becomes 380 (same as 20).
-            If dip >= 180 Then
-                dip = dip + 180
-            ElseIf dip < 180 Then
-                dip = dip - 180
+            If dipDirection >= 180 Then
+                dipDirection = dipDirection + 180
+            ElseIf dipDirection < 180 Then
+                dipDirection = dipDirection - 180
             End If
-            hand = dip * (Math.PI / 180)
-            FF = p1 * (Math.PI / 180)
+            hand = dipDirection * (Math.PI / 180)
+            FF = dip * (Math.PI / 180)
             p2 = p4 * (Math.PI / 180)
             ' Equal-angle distance of the pole from the centre. Dip 0 plots at the centre, dip 90
             ' gives 224 * tan 45 = 224 (on the rim), and dip 60 gives about 129.
             dis = 224 * Math.Tan(p2)
             ' Symbol codes: 1 hollow square, 2 hollow circle, 3 filled square, 4 plus, 5 cross, 6
             ' asterisk. Any other value is not drawn.
-            If siyoz = 1 Then
+            If symbol = 1 Then
                 ' The -3 moves the top-left corner so that the 6x6 shape is centred on the pole.
                 new_y_asix = 244 - (Math.Cos(hand) * dis) - 3
                 new_x_asix = Math.Sin(hand) * dis + 244 - 3
                 grafik.DrawRectangle(Pens.Black(), new_x_asix, new_y_asix, 6, 6)
-            ElseIf siyoz = 2 Then
+            ElseIf symbol = 2 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis) - 3
                 new_x_asix = Math.Sin(hand) * dis + 244 - 3
                 grafik.DrawEllipse(Pens.Black(), new_x_asix, new_y_asix, 6, 6)
-            ElseIf siyoz = 3 Then
+            ElseIf symbol = 3 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis) - 3
                 new_x_asix = Math.Sin(hand) * dis + 244 - 3
                 grafik.FillRectangle(brush1, new_x_asix, new_y_asix, 6, 6)
-            ElseIf siyoz = 4 Then
+            ElseIf symbol = 4 Then
 
                 new_y_asix = 244 - (Math.Cos(hand) * dis)
                 new_x_asix = Math.Sin(hand) * dis + 244
                 grafik.DrawLine(Pens.Black(), new_x_asix, new_y_asix - 3, new_x_asix, new_y_asix + 3)
                 grafik.DrawLine(Pens.Black(), new_x_asix - 3, new_y_asix, new_x_asix + 3, new_y_asix)
-            ElseIf siyoz = 5 Then
+            ElseIf symbol = 5 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis)
                 new_x_asix = Math.Sin(hand) * dis + 244
                 grafik.DrawLine(Pens.Black(), new_x_asix - 2, new_y_asix - 2, new_x_asix + 2, new_y_asix + 2)
                 grafik.DrawLine(Pens.Black(), new_x_asix - 2, new_y_asix + 2, new_x_asix + 2, new_y_asix - 2)
 
-            ElseIf siyoz = 6 Then
+            ElseIf symbol = 6 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis)
                 new_x_asix = Math.Sin(hand) * dis + 244
                 grafik.DrawLine(Pens.Black(), new_x_asix - 2, new_y_asix - 2, new_x_asix + 2, new_y_asix + 2)
@@ -154,16 +154,16 @@ Partial Public Class Form5
         teta = 0
         dSum = 0
         For i = 0 To Form1.DataGridView1.RowCount - 2
-            dip = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value
-            p1 = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value
-            p4 = p1 / 2
-            If dip >= 180 Then
-                dip = dip + 180
-            ElseIf dip < 180 Then
-                dip = dip - 180
+            dipDirection = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value
+            dip = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value
+            p4 = dip / 2
+            If dipDirection >= 180 Then
+                dipDirection = dipDirection + 180
+            ElseIf dipDirection < 180 Then
+                dipDirection = dipDirection - 180
             End If
-            hand = dip * (Math.PI / 180)
-            FF = p1 * (Math.PI / 180)
+            hand = dipDirection * (Math.PI / 180)
+            FF = dip * (Math.PI / 180)
             p2 = p4 * (Math.PI / 180)
             dis = 224 * Math.Tan(p2)
             new_y_asix1 = 244 - (Math.Cos(hand) * dis)
@@ -255,11 +255,11 @@ Partial Public Class Form5
         Dim FFF As Short
         Dim new_x_asix, new_y_asix As Integer
         Dim baslik As Short
-        Dim i, dip As Double
-        Dim p1, p4 As Double
+        Dim i, dipDirection As Double
+        Dim dip, p4 As Double
         Dim doc As Short
         Dim p2 As Double
-        Dim p5 As Double
+        Dim symbol As Double
         grafik = Graphics.FromImage(myBitmap)
         If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = myBitmap
@@ -286,35 +286,35 @@ Partial Public Class Form5
         End If
         ' draw the point of the polar.
         For i = 0 To Form1.DataGridView1.RowCount - 2
-            dip = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value
-            p1 = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value
-            p5 = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn3").Value
-            p4 = p1 / 2
-            If dip >= 180 Then
-                dip = dip + 180
-            ElseIf dip < 180 Then
-                dip = dip - 180
+            dipDirection = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value
+            dip = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value
+            symbol = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn3").Value
+            p4 = dip / 2
+            If dipDirection >= 180 Then
+                dipDirection = dipDirection + 180
+            ElseIf dipDirection < 180 Then
+                dipDirection = dipDirection - 180
             End If
-            hand = dip * (Math.PI / 180)
-            FF = p1 * (Math.PI / 180)
+            hand = dipDirection * (Math.PI / 180)
+            FF = dip * (Math.PI / 180)
             p2 = p4 * (Math.PI / 180)
             dis = 224 * Math.Tan(p2)
-            If p5 = 1 Then
+            If symbol = 1 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis) - 3
                 new_x_asix = Math.Sin(hand) * dis + 244 - 3
                 grafik.DrawRectangle(Pens.Black(), new_x_asix, new_y_asix, 6, 6)
 
-            ElseIf p5 = 2 Then
+            ElseIf symbol = 2 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis) - 3
                 new_x_asix = Math.Sin(hand) * dis + 244 - 3
                 grafik.DrawEllipse(Pens.Black(), new_x_asix, new_y_asix, 6, 6)
 
-            ElseIf p5 = 3 Then
+            ElseIf symbol = 3 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis) - 3
                 new_x_asix = Math.Sin(hand) * dis + 244 - 3
                 grafik.FillRectangle(brush1, new_x_asix, new_y_asix, 6, 6)
 
-            ElseIf p5 = 4 Then
+            ElseIf symbol = 4 Then
 
                 new_y_asix = 244 - (Math.Cos(hand) * dis)
                 new_x_asix = Math.Sin(hand) * dis + 244
@@ -322,13 +322,13 @@ Partial Public Class Form5
                 grafik.DrawLine(Pens.Black(), new_x_asix, new_y_asix - 3, new_x_asix, new_y_asix + 3)
                 grafik.DrawLine(Pens.Black(), new_x_asix - 3, new_y_asix, new_x_asix + 3, new_y_asix)
 
-            ElseIf p5 = 5 Then
+            ElseIf symbol = 5 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis)
                 new_x_asix = Math.Sin(hand) * dis + 244
                 grafik.DrawLine(Pens.Black(), new_x_asix - 2, new_y_asix - 2, new_x_asix + 2, new_y_asix + 2)
                 grafik.DrawLine(Pens.Black(), new_x_asix - 2, new_y_asix + 2, new_x_asix + 2, new_y_asix - 2)
 
-            ElseIf p5 = 6 Then
+            ElseIf symbol = 6 Then
                 new_y_asix = 244 - (Math.Cos(hand) * dis)
                 new_x_asix = Math.Sin(hand) * dis + 244
                 grafik.DrawLine(Pens.Black(), new_x_asix - 2, new_y_asix - 2, new_x_asix + 2, new_y_asix + 2)
