@@ -5,17 +5,17 @@ Public Class Form2
         Dim i, rcount As Integer
         Dim e1, j, b As Integer
 
-        Dim dipof, strike, dip1 As String
-        Dim dipdoof, dip, tdavgwinda As Double
+        Dim dipof, dipDirectionText, dipText As String
+        Dim dipDirection, dip, weight As Double
 
-        Dim swar, sfa, psi, plunge, dsr, beta, gamma As Double
-        Dim avg, avg2, sumw As Single
-        Dim suma, sump, sumw1, sumt, count As Double
+        Dim swar, friction, psi, plunge, slopeAngle, beta, gamma As Double
+        Dim planeIndex, toppleIndex, wedgeIndex As Single
+        Dim poleCount, sump, weightSum, sumt, count As Double
         Dim indwa, tdf As Double
         Dim intdata, intdata1, winda As System.IO.StreamReader
         Dim intdata0 As String
 
-        Dim beta1, psr, beta0, amountr, alphadt, ts7, ts8 As Double
+        Dim beta1, slopeAzimuth, beta0, amountr, alphadt, ts7, ts8 As Double
         Dim d, dipdif, alpha1rad, alpha, alpharad, betarad, beta0rad, betasrad, diprad, diprad1, psiavg, dsravg As Double
 
         ' Checked box means scanline weighting is on, and Form1.TextBox8 becomes the divisor ts8
@@ -70,9 +70,9 @@ Public Class Form2
                 End If
             Next i
 
-            psr = CDbl(TextBox1.Text)
-            dsr = CDbl(TextBox2.Text)
-            sfa = CDbl(TextBox3.Text)
+            slopeAzimuth = CDbl(TextBox1.Text)
+            slopeAngle = CDbl(TextBox2.Text)
+            friction = CDbl(TextBox3.Text)
 
             For i = 0 To Form1.DataGridView1.RowCount - 2 Step 1
                 If Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value = String.Empty Or Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value = String.Empty Then
@@ -84,26 +84,26 @@ Public Class Form2
                 psi = CDbl(Form1.TextBox5.Text)
                 plunge = CDbl(Form1.TextBox6.Text)
 
-                tdavgwinda = 0
-                sumw1 = 0
-                suma = 0
+                weight = 0
+                weightSum = 0
+                poleCount = 0
                 For e1 = 0 To Form1.DataGridView1.RowCount - 2 Step 1
 
-                    dipdoof = CDbl(Form1.DataGridView1.Rows(e1).Cells("DataGridViewTextBoxColumn1").Value)
+                    dipDirection = CDbl(Form1.DataGridView1.Rows(e1).Cells("DataGridViewTextBoxColumn1").Value)
                     dip = CDbl(Form1.DataGridView1.Rows(e1).Cells("DataGridViewTextBoxColumn2").Value)
 
 
 
                     ' Turns dip direction and dip into the pole's trend and plunge. For example,
                     ' 120/30 becomes 300/60.
-                    If dipdoof <= 180 Then
-                        dipdoof = dipdoof + 180
-                    ElseIf dipdoof > 180 Then
-                        dipdoof = dipdoof - 180
+                    If dipDirection <= 180 Then
+                        dipDirection = dipDirection + 180
+                    ElseIf dipDirection > 180 Then
+                        dipDirection = dipDirection - 180
                     End If
                     dip = 90 - dip
 
-                    swar = dipdoof * (Math.PI / 180)
+                    swar = dipDirection * (Math.PI / 180)
                     diprad = dip * (Math.PI / 180)
                     psiavg = psi * (Math.PI / 180)
                     dsravg = plunge * (Math.PI / 180)
@@ -111,12 +111,12 @@ Public Class Form2
                     ' weight is 1/|cos|, so a pole parallel to the scanline weighs 1 and one at
                     ' 60° weighs 2. A pole at 90° to the scanline gives a zero denominator and an
                     ' infinite weight.
-                    tdavgwinda = 1 / Math.Abs((Math.Cos(swar - psiavg) * Math.Cos(diprad) * Math.Cos(dsravg)) + (Math.Sin(diprad) * Math.Sin(dsravg)))
-                    ' suma counts rows and sumw1 sums their weights. suma / sumw1 later rescales
-                    ' the weights so they average 1. For example, weights 1 and 3 become 0.5 and
-                    ' 1.5.
-                    sumw1 = tdavgwinda + sumw1
-                    suma = suma + 1
+                    weight = 1 / Math.Abs((Math.Cos(swar - psiavg) * Math.Cos(diprad) * Math.Cos(dsravg)) + (Math.Sin(diprad) * Math.Sin(dsravg)))
+                    ' poleCount counts rows and weightSum sums their weights. poleCount / weightSum
+                    ' later rescales the weights so they average 1. For example, weights 1 and 3
+                    ' become 0.5 and 1.5.
+                    weightSum = weight + weightSum
+                    poleCount = poleCount + 1
                 Next e1
             End If
         End If
@@ -134,14 +134,14 @@ Public Class Form2
             dipof = intdata.ReadLine()
             intdata0 = intdata1.ReadLine()
             indwa = winda.ReadLine()
-            diprad1 = dsr * (Math.PI / 180)
+            diprad1 = slopeAngle * (Math.PI / 180)
             d = d + 1
             ' Folds the trend difference into 0-180. For example, azimuth 10 against trend 350
             ' gives 20, not 340.
-            If Math.Abs(psr - CDbl(dipof)) <= 180 Then
-                dipdif = Math.Abs(psr - CDbl(dipof))
-            ElseIf Math.Abs(psr - CDbl(dipof)) > 180 Then
-                dipdif = Math.Abs(Math.Abs(psr - CDbl(dipof)) - 360)
+            If Math.Abs(slopeAzimuth - CDbl(dipof)) <= 180 Then
+                dipdif = Math.Abs(slopeAzimuth - CDbl(dipof))
+            ElseIf Math.Abs(slopeAzimuth - CDbl(dipof)) > 180 Then
+                dipdif = Math.Abs(Math.Abs(slopeAzimuth - CDbl(dipof)) - 360)
             End If
 
             alpha1rad = dipdif * (Math.PI / 180)
@@ -153,19 +153,19 @@ Public Class Form2
             If Not Form1.CheckBox1.Checked Then
                 ' A wedge counts when its line plunges out of the face (plunge <= alpha) and at
                 ' least as steeply as the friction angle.
-                If dipdif <= 90 And CDbl(intdata0) <= alpha And CDbl(intdata0) >= sfa Then
+                If dipdif <= 90 And CDbl(intdata0) <= alpha And CDbl(intdata0) >= friction Then
                     alphadt = alphadt + 1
                 End If
-                If dipdif > 90 And CDbl(intdata0) > alpha And CDbl(intdata0) < sfa Then
+                If dipdif > 90 And CDbl(intdata0) > alpha And CDbl(intdata0) < friction Then
                     alphadt = alphadt
                 End If
 
             ElseIf Form1.CheckBox1.Checked = True Then
-                If dipdif <= 90 And CDbl(intdata0) <= alpha And CDbl(intdata0) >= sfa Then
+                If dipdif <= 90 And CDbl(intdata0) <= alpha And CDbl(intdata0) >= friction Then
                     amountr = ts7 / ts8 * indwa
                     alphadt = alphadt + amountr
                 End If
-                If dipdif > 90 And CDbl(intdata0) > alpha And CDbl(intdata0) < sfa Then
+                If dipdif > 90 And CDbl(intdata0) > alpha And CDbl(intdata0) < friction Then
                     alphadt = alphadt
                 End If
 
@@ -178,8 +178,8 @@ Public Class Form2
 
         Loop
         ' An empty intdata file leaves d and alphadt at 0, and the index 0.
-        sumw = System.Math.Round(alphadt / Math.Max(d, 1), 2)
-        Me.TextBox5.Text = sumw
+        wedgeIndex = System.Math.Round(alphadt / Math.Max(d, 1), 2)
+        Me.TextBox5.Text = wedgeIndex
 
 
         Finally
@@ -198,21 +198,21 @@ Public Class Form2
         For j = 0 To Form1.DataGridView1.RowCount - 2 Step 1
             sump = sump + 1
 
-            dipdoof = CDbl(Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value)
+            dipDirection = CDbl(Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn1").Value)
             dip = CDbl(Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value)
-            If Math.Abs(psr - dipdoof) <= 180 Then
-                dipdif = Math.Abs(psr - dipdoof)
-            ElseIf Math.Abs(psr - dipdoof) > 180 Then
-                dipdif = Math.Abs(Math.Abs(psr - dipdoof) - 360)
+            If Math.Abs(slopeAzimuth - dipDirection) <= 180 Then
+                dipdif = Math.Abs(slopeAzimuth - dipDirection)
+            ElseIf Math.Abs(slopeAzimuth - dipDirection) > 180 Then
+                dipdif = Math.Abs(Math.Abs(slopeAzimuth - dipDirection) - 360)
             End If
             alpha1rad = dipdif * (Math.PI / 180)
-            diprad1 = dsr * (Math.PI / 180)
+            diprad1 = slopeAngle * (Math.PI / 180)
             alpharad = Math.Atan((Math.Tan(diprad1) * Math.Cos(alpha1rad)))
             alpha = Math.Abs(alpharad * (180 / Math.PI))
             If Not Form1.CheckBox1.Checked Then
                 ' Plane sliding needs the joint to dip within 20° of the slope azimuth, at no more
                 ' than the apparent face dip and no less than the friction angle.
-                If dipdif <= 20 And dip <= alpha And dip >= sfa Then
+                If dipdif <= 20 And dip <= alpha And dip >= friction Then
                     tdf = tdf + 1
                 Else
                     tdf = tdf
@@ -221,14 +221,14 @@ Public Class Form2
             ElseIf Form1.CheckBox1.Checked = True Then
                 psi = CDbl(Form1.TextBox5.Text)
                 plunge = CDbl(Form1.TextBox6.Text)
-                If dipdoof <= 180 Then
-                    dipdoof = dipdoof + 180
-                ElseIf dipdoof > 180 Then
-                    dipdoof = dipdoof - 180
+                If dipDirection <= 180 Then
+                    dipDirection = dipDirection + 180
+                ElseIf dipDirection > 180 Then
+                    dipDirection = dipDirection - 180
                 End If
 
                 dip = 90 - dip
-                swar = dipdoof * (Math.PI / 180)
+                swar = dipDirection * (Math.PI / 180)
                 diprad = dip * (Math.PI / 180)
                 psiavg = psi * (Math.PI / 180)
                 dsravg = plunge * (Math.PI / 180)
@@ -236,9 +236,9 @@ Public Class Form2
 
                 ' The weight is computed from the pole, so dip was overwritten and is reread on
                 ' the next line before the plane test.
-                amountr = suma / sumw1 * indwa
+                amountr = poleCount / weightSum * indwa
                 dip = CDbl(Form1.DataGridView1.Rows(j).Cells("DataGridViewTextBoxColumn2").Value)
-                If dipdif <= 20 And dip <= alpha And dip >= sfa Then
+                If dipdif <= 20 And dip <= alpha And dip >= friction Then
                     tdf = tdf + amountr
                 Else
                     tdf = tdf
@@ -249,35 +249,35 @@ Public Class Form2
         Next j
 
 
-        avg = System.Math.Round(tdf / sump, 2)
-        Me.TextBox4.Text = avg
+        planeIndex = System.Math.Round(tdf / sump, 2)
+        Me.TextBox4.Text = planeIndex
 
         sumt = 0
         count = 0
         For b = 0 To Form1.DataGridView1.RowCount - 2 Step 1
             count = count + 1
-            dipdoof = CDbl(Form1.DataGridView1.Rows(b).Cells("DataGridViewTextBoxColumn1").Value)
+            dipDirection = CDbl(Form1.DataGridView1.Rows(b).Cells("DataGridViewTextBoxColumn1").Value)
             dip = CDbl(Form1.DataGridView1.Rows(b).Cells("DataGridViewTextBoxColumn2").Value)
-            If dip > 90 Or dipdoof > 360 Then
-                MsgBox("Invalid Data Entered!!" & dipdoof & "," & dip)
+            If dip > 90 Or dipDirection > 360 Then
+                MsgBox("Invalid Data Entered!!" & dipDirection & "," & dip)
             Else
 
 
                 ' betarad holds degrees here: 90 + friction - slope angle. It is converted on the
                 ' next lines. For example, a 60° slope with 30° friction gives 60°.
-                betarad = 90 + sfa - dsr
+                betarad = 90 + friction - slopeAngle
 
                 ' gamma is the slope azimuth reversed, the direction opposite the face.
-                If psr + 180 <= 360 Then
-                    gamma = psr + 180
-                ElseIf psr + 180 > 360 Then
-                    gamma = Math.Abs(360 - (psr + 180))
+                If slopeAzimuth + 180 <= 360 Then
+                    gamma = slopeAzimuth + 180
+                ElseIf slopeAzimuth + 180 > 360 Then
+                    gamma = Math.Abs(360 - (slopeAzimuth + 180))
                 End If
 
-                If Math.Abs(dipdoof - gamma) <= 180 Then
-                    beta0 = Math.Abs(dipdoof - gamma)
-                ElseIf Math.Abs(dipdoof - gamma) > 180 Then
-                    beta0 = Math.Abs(Math.Abs(dipdoof - gamma) - 360)
+                If Math.Abs(dipDirection - gamma) <= 180 Then
+                    beta0 = Math.Abs(dipDirection - gamma)
+                ElseIf Math.Abs(dipDirection - gamma) > 180 Then
+                    beta0 = Math.Abs(Math.Abs(dipDirection - gamma) - 360)
                 End If
 
                 beta0rad = beta0 * (Math.PI / 180)
@@ -294,32 +294,32 @@ Public Class Form2
                 If Not Form1.CheckBox1.Checked Then
                     ' The raw azimuth difference is not folded. 150-210 keeps joints dipping into
                     ' the slope within 30° of directly opposite.
-                    If Math.Abs(psr - dipdoof) <= 210 And Math.Abs(psr - dipdoof) >= 150 And dip >= beta1 Then
+                    If Math.Abs(slopeAzimuth - dipDirection) <= 210 And Math.Abs(slopeAzimuth - dipDirection) >= 150 And dip >= beta1 Then
                         sumt = sumt + 1
                     Else
                         sumt = sumt
                     End If
                 ElseIf Form1.CheckBox1.Checked = True Then
-                    If dipdoof <= 180 Then
-                        dipdoof = dipdoof + 180
-                    ElseIf dipdoof > 180 Then
-                        dipdoof = dipdoof - 180
+                    If dipDirection <= 180 Then
+                        dipDirection = dipDirection + 180
+                    ElseIf dipDirection > 180 Then
+                        dipDirection = dipDirection - 180
                     End If
 
                     dip = 90 - dip
-                    swar = dipdoof * (Math.PI / 180)
+                    swar = dipDirection * (Math.PI / 180)
                     diprad = dip * (Math.PI / 180)
                     psiavg = psi * (Math.PI / 180)
                     dsravg = plunge * (Math.PI / 180)
                     indwa = 1 / Math.Abs((Math.Cos(swar - psiavg) * Math.Cos(diprad) * Math.Cos(dsravg)) + (Math.Sin(diprad) * Math.Sin(dsravg)))
 
-                    amountr = suma / sumw1 * indwa
+                    amountr = poleCount / weightSum * indwa
 
                     ' Restores the raw dip direction and dip overwritten by the pole conversion
                     ' above.
-                    dipdoof = CDbl(Form1.DataGridView1.Rows(b).Cells("DataGridViewTextBoxColumn1").Value)
+                    dipDirection = CDbl(Form1.DataGridView1.Rows(b).Cells("DataGridViewTextBoxColumn1").Value)
                     dip = CDbl(Form1.DataGridView1.Rows(b).Cells("DataGridViewTextBoxColumn2").Value)
-                    If Math.Abs(psr - dipdoof) <= 210 And Math.Abs(psr - dipdoof) >= 150 And dip >= beta1 Then
+                    If Math.Abs(slopeAzimuth - dipDirection) <= 210 And Math.Abs(slopeAzimuth - dipDirection) >= 150 And dip >= beta1 Then
                         sumt = sumt + amountr
                     Else
                         sumt = sumt
@@ -329,17 +329,17 @@ Public Class Form2
 
             End If
         Next b
-        avg2 = System.Math.Round(sumt / count, 2)
-        Me.TextBox6.Text = avg2
+        toppleIndex = System.Math.Round(sumt / count, 2)
+        Me.TextBox6.Text = toppleIndex
 
-        strike = ("")
-        dip1 = ("")
+        dipDirectionText = ("")
+        dipText = ("")
         ' After the loop, i is one past the last data row, which equals the row count. The summary
         ' reports i as the number of data.
         For i = 0 To Form1.DataGridView1.RowCount - 2 Step 1
 
-            strike = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value.ToString()
-            dip1 = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value.ToString()
+            dipDirectionText = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn1").Value.ToString()
+            dipText = Form1.DataGridView1.Rows(i).Cells("DataGridViewTextBoxColumn2").Value.ToString()
 
         Next i
 
