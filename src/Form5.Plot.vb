@@ -281,7 +281,7 @@ Partial Public Class Form5
             Dim p1 As New SolidBrush(Color.Red)
             Dim ct, ct1 As Integer
             Dim i1, iz As Double
-            Dim scanline_trend, scanline_plunge, Vector_Freq, Sum1, Totoalcount As Double
+            Dim scanline_trend, scanline_plunge, Vector_Freq, Sum1, totalCount As Double
             Dim adip_dir_rad, adip_rad, scanline_trend_rad, scanline_plunge_pole_rad, adist11, adist1 As Double
             Dim angle_diff, angle_diff_rad, slope_rad, Slope_Bisector_Alpha, Slope_Bisector_Dip As Double
             Dim psi_rad, psi_rad1, dip_dir_opp, lang_rad, SlopeWedgeAlpha1, SlopeWedgePhi1 As Double
@@ -299,9 +299,9 @@ Partial Public Class Form5
                 scanline_plunge = Form1.TextBox6.Text
                 Vector_Freq = 0
                 Sum1 = 0
-                Totoalcount = 0
+                totalCount = 0
                 ' This first pass only sums the raw weights into Sum1 and counts the rows into
-                ' Totoalcount. The scoring pass needs both totals before it can normalise any
+                ' totalCount. The scoring pass needs both totals before it can normalise any
                 ' single row's weight.
                 For iz = 0 To Form1.DataGridView1.RowCount - 2
                     adip_dir = Form1.DataGridView1.Rows(iz).Cells("DataGridViewTextBoxColumn1").Value
@@ -332,7 +332,7 @@ Partial Public Class Form5
                     ' without bound as that angle nears 90°.
                     Vector_Freq = 1 / Abs((Cos(adip_dir_rad - scanline_trend_rad) * Cos(adip_rad) * Cos(scanline_plunge_pole_rad)) + (Sin(adip_rad) * Sin(scanline_plunge_pole_rad)))
                     Sum1 = Vector_Freq + Sum1
-                    Totoalcount = Totoalcount + 1
+                    totalCount = totalCount + 1
                 Next
             End If
 
@@ -470,7 +470,7 @@ Partial Public Class Form5
                         ' and a weighted index stays between 0 and 1 like the plain count. Raw
                         ' weights 1, 1 and 4 give Sum1 = 6 and a factor of 3/6, hence 0.5, 0.5
                         ' and 2.
-                        adist1 = Totoalcount / Sum1 * adist11
+                        adist1 = totalCount / Sum1 * adist11
 
                         ' The steps above turned adip into the pole plunge for the weight. The
                         ' plane-failure test needs the dip itself, so it is read again from
@@ -553,7 +553,7 @@ Partial Public Class Form5
                         scanline_plunge_pole_rad = scanline_plunge * (Pi / 180)
 
                         adist11 = 1 / Abs((Cos(adip_dir_rad - scanline_trend_rad) * Cos(adip_rad) * Cos(scanline_plunge_pole_rad)) + (Sin(adip_rad) * Sin(scanline_plunge_pole_rad)))
-                        adist1 = Totoalcount / Sum1 * adist11
+                        adist1 = totalCount / Sum1 * adist11
 
                         ' Both values are read back after the weight step because the toppling
                         ' test compares the grid dip direction and dip, not the pole values.
@@ -1872,7 +1872,7 @@ Partial Public Class Form5
             Dim ct, sum As Double
             Dim slope_azim1, slope_angle1, frict_angle1 As Double
             Dim inx, int_trend, int_plunge, int_weight As Double
-            Dim Totoalcount, Sum1, adist1 As Double
+            Dim totalCount, Sum1, adist1 As Double
             Dim angle_diff, angle_diff_rad, slope_rad, Slope_Bisector_Alpha, Slope_Bisector_Dip As Double
             Dim wfi As Single
             ct = 0
@@ -1957,10 +1957,10 @@ Partial Public Class Form5
                     Slope_Bisector_Alpha = Atan(Tan(slope_rad) * Cos(angle_diff_rad))
                     Slope_Bisector_Dip = Abs(Slope_Bisector_Alpha * 57.29577951308232)
 
-                    ' Totoalcount and Sum1 come from TextBox7 and TextBox8 and are the same on
+                    ' totalCount and Sum1 come from TextBox7 and TextBox8 and are the same on
                     ' every pass. The weight count/sum·w is normalised by the same rule as the
                     ' plane-failure index.
-                    Totoalcount = Form1.TextBox7.Text
+                    totalCount = Form1.TextBox7.Text
                     Sum1 = Form1.TextBox8.Text
 
                     If CheckBox1.Checked = False Then
@@ -1976,7 +1976,7 @@ Partial Public Class Form5
                         End If
                     ElseIf CheckBox1.Checked = True Then
                         If angle_diff <= 90 And int_plunge <= Slope_Bisector_Dip And int_plunge >= frict_angle1 Then
-                            adist1 = Totoalcount / Sum1 * int_weight
+                            adist1 = totalCount / Sum1 * int_weight
                             sum = sum + adist1
                         End If
                         If angle_diff > 90 And int_plunge > Slope_Bisector_Dip And int_plunge < frict_angle1 Then
