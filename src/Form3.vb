@@ -75,10 +75,10 @@ Public Class Form3
         Next
 
         Dim discontfibc, Sum_WI_Scan_Line As Double
-        Dim SDR, D As Double
+        Dim scanTrendRad, scanPlungeRad As Double
         Dim dr2 As Integer
         Dim dipdir, dip As Double
-        Dim scanstrike, scandip As Double
+        Dim poleTrendRad, polePlungeRad As Double
         If Form1.CheckBox1.Checked = True Then
             scandipdir = Form1.TextBox5.Text
             scanplunge = Form1.TextBox6.Text
@@ -97,17 +97,17 @@ Public Class Form3
                     dipdir = dipdir - 180
                 End If
                 dip = 90 - dip
-                scanstrike = dipdir * Math.PI / 180
-                scandip = dip * Math.PI / 180
-                SDR = scandipdir * Math.PI / 180
-                D = scanplunge * Math.PI / 180
+                poleTrendRad = dipdir * Math.PI / 180
+                polePlungeRad = dip * Math.PI / 180
+                scanTrendRad = scandipdir * Math.PI / 180
+                scanPlungeRad = scanplunge * Math.PI / 180
                 ' The dip direction is turned by 180 and the dip replaced by 90 minus dip, which
                 ' gives the pole's trend and plunge. The value is 1 over the absolute cosine of
                 ' the angle between pole and scan line. For example, a scan line at 0/0 and a
                 ' joint at 0/30 give a pole at 180/60, a cosine of -0.5 and a weight of 2. A joint
                 ' whose pole is at right angles to the scan line gives a zero denominator, and the
                 ' Double result is Infinity.
-                scandipa = 1 / (Math.Abs((Math.Cos(scanstrike - SDR) * Math.Cos(scandip) * Math.Cos(D)) + (Math.Sin(scandip) * Math.Sin(D))))
+                scandipa = 1 / (Math.Abs((Math.Cos(poleTrendRad - scanTrendRad) * Math.Cos(polePlungeRad) * Math.Cos(scanPlungeRad)) + (Math.Sin(polePlungeRad) * Math.Sin(scanPlungeRad))))
                 Sum_WI_Scan_Line = scandipa + Sum_WI_Scan_Line
                 discontfibc = discontfibc + 1
             Next
@@ -255,11 +255,11 @@ Public Class Form3
                         dipdir = dipdir - 180
                     End If
                     dip = 90 - dip
-                    scanstrike = dipdir * Math.PI / 180
-                    scandip = dip * Math.PI / 180
-                    SDR = scandipdir * Math.PI / 180
-                    D = scanplunge * Math.PI / 180
-                    lambda = 1 / (Math.Abs((Math.Cos(scanstrike - SDR) * Math.Cos(scandip) * Math.Cos(D)) + (Math.Sin(scandip) * Math.Sin(D))))
+                    poleTrendRad = dipdir * Math.PI / 180
+                    polePlungeRad = dip * Math.PI / 180
+                    scanTrendRad = scandipdir * Math.PI / 180
+                    scanPlungeRad = scanplunge * Math.PI / 180
+                    lambda = 1 / (Math.Abs((Math.Cos(poleTrendRad - scanTrendRad) * Math.Cos(polePlungeRad) * Math.Cos(scanPlungeRad)) + (Math.Sin(polePlungeRad) * Math.Sin(scanPlungeRad))))
                     ' The weight is divided by the mean weight over all rows, so the weights
                     ' average to 1. For example, weights of 1 and 2 have a mean of 1.5 and become
                     ' 0.667 and 1.333.
@@ -340,11 +340,11 @@ Public Class Form3
                         dipdir = dipdir - 180
                     End If
                     dip = 90 - dip
-                    scanstrike = dipdir * Math.PI / 180
-                    scandip = dip * Math.PI / 180
-                    SDR = scandipdir * Math.PI / 180
-                    D = scanplunge * Math.PI / 180
-                    lambda = 1 / (Math.Abs((Math.Cos(scanstrike - SDR) * Math.Cos(scandip) * Math.Cos(D)) + (Math.Sin(scandip) * Math.Sin(D))))
+                    poleTrendRad = dipdir * Math.PI / 180
+                    polePlungeRad = dip * Math.PI / 180
+                    scanTrendRad = scandipdir * Math.PI / 180
+                    scanPlungeRad = scanplunge * Math.PI / 180
+                    lambda = 1 / (Math.Abs((Math.Cos(poleTrendRad - scanTrendRad) * Math.Cos(polePlungeRad) * Math.Cos(scanPlungeRad)) + (Math.Sin(polePlungeRad) * Math.Sin(scanPlungeRad))))
                     WMa = ((discontfibc / Sum_WI_Scan_Line) * lambda)
                     ' The dip direction and dip were changed to pole values, so both are reloaded.
                     dipdir = Form1.DataGridView1.Rows(dr2).Cells("DataGridViewTextBoxColumn1").Value
