@@ -372,7 +372,7 @@ Partial Public Class Form5
 
             If Math.Pow((e.X - 244), 2) + Math.Pow((e.Y - 244), 2) < 224 * 224 Then
                 If e.X >= 244 And e.Y < 244 Then
-                    Button7.Text = "Dip Direction:" + CInt(DipX).ToString
+                    Button7.Text = "Dip Direction:" + DipX.ToString
                     Button8.Text = "Dip:" + CStr(Math.Round(90 - 2 * DipY, 1))
                 ElseIf e.X >= 244 And e.Y >= 244 Then
                     Button7.Text = "Dip Direction:" + (DipX + 180).ToString

@@ -3,10 +3,9 @@ Imports System.IO
 Public Class Form6
 
     Private Sub Button1_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim pi As Double = 3.1415926535897931
         Dim rowIndex As Integer = DataGridView1.Rows.Add()
         DataGridView1.Rows(rowIndex).Cells(0).Value = "a"
-        DataGridView1.Rows(rowIndex).Cells(1).Value = pi
+        DataGridView1.Rows(rowIndex).Cells(1).Value = Math.PI
         DataGridView1.Rows(rowIndex).Cells(2).Value = rowIndex + 1
 
     End Sub
