@@ -189,7 +189,6 @@ Public Class Form4
                 plunge = plungeReader.ReadLine()
 
                 lineWeight = weightReader.ReadLine()
-                slopeAngleRad = slopeAngle * (Math.PI / 180)
 
                 ' Wraps the bearing difference into 0–180. For example, an azimuth of 350 against
                 ' 10 gives 20, not 340.

@@ -136,7 +136,6 @@ Public Class Form9
                     trend = CDbl(trendReader.ReadLine())
                     plunge = CDbl(plungeReader.ReadLine())
                     lineWeight = CDbl(weightReader.ReadLine())
-                    slopeAngleRad = slopeAngle * Math.PI / 180
                     Dim difference, differenceRad As Double
 
                     ' Folds the azimuth difference into 0 to 180, e.g. slope 350 and trend 10 give
